@@ -1,0 +1,7 @@
+Imports System.Drawing
+''' <summary>
+''' لیست تصاویر صفحات
+''' </summary>
+Friend Class PageImageList
+    Inherits List(Of Image)
+End Class
