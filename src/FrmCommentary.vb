@@ -87,7 +87,7 @@ Public Class FrmCommentary
         ' Save the selected Text as last used.
         UpdateCursor(True, Cursors.WaitCursor)
         ' The index is saved at once so the same section can be picked again next time.
-        SettingsLocal(0, 2).Int = LsvTextx.CheckedItems(0).Index
+        SettingsLocal(0, 5).Int = LsvTextx.CheckedItems(0).Index
         SettingsSave(0, SettingsLocalFile, SettingsLocal)
 
         ' Load the commentary.

@@ -689,7 +689,7 @@ Friend Class FrmGames
                 Next cy
                 'Sort the items
                 Array.Sort(chooseWords)
-            Case ModMain.EnumGamesCrushOption.KeywordChapterId, ModMain.EnumGamesCrushOption.VerseChapterId
+            Case ModMain.EnumGamesCrushOption.OnceUsedChapterId, ModMain.EnumGamesCrushOption.VerseChapterId
                 '       The correct answer
                 If PublicGamesOption = ModMain.EnumGamesCrushOption.VerseChapterId Then word.Text = VerseFirstWordsGet(CInt(PublicEntrys(tx).Locations(0).Refx))
                 Dim ChapterxAnswers(CrushButtonMax - 1) As Integer

@@ -58,7 +58,7 @@ Friend Class FrmScripture
     Dim Htagposies() As Integer = HtagRtxFind(RtxExScripture, RtxXySelstart(RtxExScripture, e.X, e.Y), Htags, 1)
     If Htagposies Is Nothing = False Then
       Dim Htagpop As String
-      HtagShow(TtpHtag, RtxExScripture, ModRtz.EnumHtagCode.List, HtagPop(Htags, Htagposies))
+      HtagShow(TtpHtag, RtxExScripture, ModRtz.EnumHtagCode.List, ModSt.HtagPop(Htags, Htagposies))
       Htagpop = String.Empty
       For Each posi As Integer In Htagposies
         StringAddDelim(Htagpop, ", ")

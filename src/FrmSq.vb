@@ -34,7 +34,7 @@ Public Class FrmSq
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.TopLeft
             End With
         End With
-        ModSt.TextxPop(Nothing, Me.CboTextx, Nothing, ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqTextxNbr).Int, 0, -1, False, True, True, False)
+        ModSt.TextxPop(Nothing, Me.CboTextx, Nothing, ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqTextX).Int, 0, -1, False, True, True, False)
 
     End Sub
 
@@ -44,7 +44,7 @@ Public Class FrmSq
             ' ButShow.Enabled from the saved setting. Until the first paint, Resize and
             ' CheckedChanged do nothing.
             Loaded = True
-            Me.ChkShowAnswer.Checked = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqShowAnswer).Bool
+            Me.ChkShowAnswer.Checked = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqShowAnswerFlag).Bool
         End If
     End Sub
 
@@ -83,7 +83,7 @@ Public Class FrmSq
 
     Private Sub ChkShowAnswer_CheckedChanged(sender As Object, e As EventArgs) Handles ChkShowAnswer.CheckedChanged
         If Loaded Then
-            ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqShowAnswer).Bool = Me.ChkShowAnswer.Checked
+            ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqShowAnswerFlag).Bool = Me.ChkShowAnswer.Checked
             ModSettingsFile.SettingsSave(0, ModMain.SettingsLocalFile, ModMain.SettingsLocal)
             Me.ButShow.Enabled = Not Me.ChkShowAnswer.Checked
             If Me.ChkShowAnswer.Checked Then
@@ -102,7 +102,7 @@ Public Class FrmSq
         ModCommon.UpdateCursor(True, Cursors.WaitCursor)
         ' The index is saved so that the form reopens on the same range, since Load passes it to
         ' TextxPop.
-        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqTextxNbr).Int = Me.CboTextx.SelectedIndex
+        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqTextX).Int = Me.CboTextx.SelectedIndex
         ModSettingsFile.SettingsSave(0, ModMain.SettingsLocalFile, ModMain.SettingsLocal)
         ' Cleared first, otherwise the rows for the new range would be added after the old ones.
         Me.GrdSq.Rows.Clear()

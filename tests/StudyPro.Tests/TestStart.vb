@@ -1,0 +1,20 @@
+''' <summary>
+''' Starts the program's shared state once for the tests as My.Application's Startup does, with the
+''' settings in a fresh folder and BBT as the saved organization.
+''' </summary>
+Public Class TestStart
+    Private Shared Started As Boolean
+
+    Public Shared Sub Start()
+        If Started Then Exit Sub
+        Started = True
+        Environment.SetEnvironmentVariable("STUDYPRO_APPDATA", Path.Combine(Path.GetTempPath(), "StudyProTests-" & Guid.NewGuid.ToString("N")))
+        ProgInfo.Id = EnumProgId.StudyPro
+        ProgInfo.Orgcodes = "/BBT/AG/UPCJR/UPCSR/AACS/MACSA/OVBQ/BQF/CMA/FM/NAZ/"
+        CommonStart(False, 0, "", "", "")
+        ModInfo.Orgcodex = EnumOrgcodex.BBT
+        SettingsLocalInit()
+        SettingsStart()
+        TextStart()
+    End Sub
+End Class
