@@ -249,6 +249,7 @@ Friend Class FrmDecksCards
         'Toggles the bookmark status of the current card.
 
         CardsDatas(CardsDatasx).Bookmark = Not CardsDatas(CardsDatasx).Bookmark
+        CardsInfo.BookmarkedCount += If(CardsDatas(CardsDatasx).Bookmark, 1, -1)
         DecksCardsFileDataWrite(PublicFile, CardsDatas, CardsDatasx, False)
 
         ' Redrawing updates the bookmark label, but also re-speaks the prompt and hides the answer

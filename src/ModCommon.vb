@@ -233,13 +233,23 @@ Partial Module ModCommon
 
 #Region "SECTION FORMS"
     ''' <summary>
-    ''' Readies a form: its icon, its title and the look of its ButtonEx buttons (PanBar and Buttons,
-    ''' a dialog's button bar, are laid out by the designer).
+    ''' Readies a form: its icon, its title and the look of its ButtonEx buttons (PanBar, a dialog's
+    ''' button bar, is laid out by the designer). Buttons (one or an array) are the dialog's buttons:
+    ''' the one whose DialogResult is Cancel cancels, the others close it with OK.
     ''' </summary>
     Public Sub FrmInit(Frm As Form, Img As Image, Title As String, Optional PanBar As Panel = Nothing, Optional Buttons As Object = Nothing)
         If Img IsNot Nothing Then Frm.Icon = Icon.FromHandle(New Bitmap(Img, 16, 16).GetHicon)
         If Title <> "" Then Frm.Text = Title
         ButtonExInit(Frm)
+        If Buttons Is Nothing Then Exit Sub
+        For Each Button As Button In If(TypeOf Buttons Is Button, {CType(Buttons, Button)}, CType(Buttons, Button()))
+            If Button.DialogResult = DialogResult.Cancel Then
+                Frm.CancelButton = Button
+            Else
+                Button.DialogResult = DialogResult.OK
+                Frm.AcceptButton = Button
+            End If
+        Next
     End Sub
 
     ''' <summary>Gives the ButtonEx buttons of the form (or control) the hand cursor.</summary>

@@ -244,8 +244,9 @@ Partial Module ModSt
         Private St As RtzState
         Private Style As ModRtz.EnumHiliteStyle
         Private Run As Integer
-        Private X As Single
-        Private Indent As Single
+        Private Const Margin As Single = 2 ' left and right, room for a hilite's edge
+        Private X As Single = Margin
+        Private Indent As Single = Margin
 
         Public Sub New(Width As Integer)
             Me.Width = Width
@@ -302,7 +303,7 @@ Partial Module ModSt
                 Case "highlight" : St.Back = If(N = 0, Color.Empty, SettingsColor(N))
                 Case "par", "line" : PlaceWord() : NewLine(Name = "par")
                 Case "li"
-                    Indent = N : If X < Indent Then X = Indent
+                    Indent = Margin + N : If X < Indent Then X = Indent
                 Case "tab" : Buf.Append(" "c)
                 Case "hs"
                     Style = CType(N, ModRtz.EnumHiliteStyle) : If N <> 0 Then Run += 1
@@ -368,7 +369,7 @@ Partial Module ModSt
         Private Sub PlaceWord()
             If Word.Count = 0 Then Exit Sub
             Dim Wide As Single = Word.Sum(Function(P) P.Width) - Word.Last.Width + Word.Last.Ink
-            If X + Wide > Width And X > Indent Then NewLine(False)
+            If X + Wide > Width - Margin And X > Indent Then NewLine(False)
             Dim Line As Integer = Ascents.Count - 1
             For Each Piece As RtzPiece In Word
                 Piece.X = X : Piece.Line = Line : X += Piece.Width
@@ -387,7 +388,7 @@ Partial Module ModSt
                 Ascents(Line) = FontAscent(Fnt) : Descents(Line) = Fnt.GetHeight(G) - Ascents(Line)
             End If
             Ascents.Add(0) : Descents.Add(0)
-            If Paragraph Then Indent = 0
+            If Paragraph Then Indent = Margin
             X = Indent
         End Sub
 

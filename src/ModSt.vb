@@ -645,9 +645,9 @@ Partial Module ModSt
         End Get
     End Property
 
-    ''' <summary>The chapterxs Range lists ("1,3,4"); none for the whole text ("" or Nothing).</summary>
+    ''' <summary>The chapterxs Range lists ("1,3,4", or a deck's "1;3;4;"); none for the whole text ("" or Nothing).</summary>
     Private Function RangeChapterList(Range As StructRange) As List(Of Integer)
-        Return (Range.Chapters & "").Split(","c).Where(Function(Part) Val(Part) > 0).Select(Function(Part) CInt(Val(Part))).ToList
+        Return (Range.Chapters & "").Split({","c, ";"c}).Where(Function(Part) Val(Part) > 0).Select(Function(Part) CInt(Val(Part))).ToList
     End Function
 
     ''' <summary>

@@ -5,9 +5,16 @@
 Public Class TestStart
     Private Shared Started As Boolean
 
+    Private Shared ReadOnly Lock As New Object
+
     Public Shared Sub Start()
-        If Started Then Exit Sub
-        Started = True
+        SyncLock Lock
+            If Not Started Then Begin()
+            Started = True
+        End SyncLock
+    End Sub
+
+    Private Shared Sub Begin()
         Environment.SetEnvironmentVariable("STUDYPRO_APPDATA", Path.Combine(Path.GetTempPath(), "StudyProTests-" & Guid.NewGuid.ToString("N")))
         ProgInfo.Id = EnumProgId.StudyPro
         ProgInfo.Orgcodes = "/BBT/AG/UPCJR/UPCSR/AACS/MACSA/OVBQ/BQF/CMA/FM/NAZ/"

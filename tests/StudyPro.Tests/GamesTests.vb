@@ -1,0 +1,119 @@
+''' <summary>
+''' The games on chapters 1-4 of the sample text: the init dialog's OK, the main window's hand-on to
+''' FrmGames, a click in the keyword test's verse, and the answer sets Crush builds for each option.
+''' </summary>
+Public Class GamesTests
+
+    Private Shared Function Chapters1To4() As StructRange
+        Return New StructRange With {.Type = EnumRangeType.Chapters, .Chapters = "4,2,3,1"}
+    End Function
+
+    Private Shared Function Run(Games As FrmGames, Name As String, ParamArray Args() As Object) As Object
+        Return GetType(FrmGames).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Games, Args)
+    End Function
+
+    Private Shared Function Field(Games As FrmGames, Name As String) As Object
+        Return GetType(FrmGames).GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Games)
+    End Function
+
+    <Fact>
+    Public Sub InitOkClosesWithOkAndSavesTimerAndSpeed()
+        TestStart.Start()
+        Using Init As New FrmGamesInit With {.PublicTool = EnumTool.GamesCrush}
+            Init.Show()
+            Assert.True(Init.GbxSpeed.Visible And Init.GbxCrush.Visible)
+            Init.UpdTimerMinutes.Value = 2
+            Init.LsvExSpeed.Items(3).Checked = True
+            Init.LsvExCrush.Items(2).Checked = True
+            Init.ButExOk.PerformClick()
+            Assert.Equal(DialogResult.OK, Init.DialogResult)
+            Assert.Equal({2, 3}, {SettingsLocal(0, 12).Int, SettingsLocal(0, 13).Int})
+            Assert.Equal(EnumGamesCrushOption.OnceUsedChapterId, CType(Init.LsvExCrush.CheckedItems(0).Tag, EnumGamesCrushOption))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HandOnGivesTheChaptersAscendingAndTheVersesOrOnceUsedWordsInTextOrder()
+        TestStart.Start()
+        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesChapterid, Chapters1To4, EnumGamesCrushOption.VerseBeginning)
+            Assert.Equal({1, 2, 3, 4}, Games.PublicChapterxs)
+            Dim Low As Integer = TextData.Chapters(1).RefxLow
+            Assert.Equal(Enumerable.Range(Low, TextData.Chapters(4).RefxHigh - Low + 1), Games.PublicEntrys.Select(Function(E) E.Locations(0).Refx))
+            Assert.All(Games.PublicEntrys, Sub(E) Assert.Equal(TextData.Verses(E.Locations(0).Refx).Ref, E.Text))
+        End Using
+        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCrush, Chapters1To4, EnumGamesCrushOption.OnceUsedChapterId)
+            Dim Refxs = Games.PublicEntrys.Select(Function(E) E.Locations(0).Refx).ToList
+            Assert.True(Refxs.Count > 15)
+            Assert.Equal(Refxs.OrderBy(Function(R) R), Refxs)
+            Assert.All(Games.PublicEntrys, Sub(E)
+                                               Assert.Equal(1, TextData.Wordxs(E.WordxKey).Occurs)
+                                               Assert.InRange(TextData.Verses(E.Locations(0).Refx).ChapterKey, 1, 4)
+                                               ' The word stands at its place in its verse.
+                                               Dim Words = ParseText(TextData.Verses(E.Locations(0).Refx).Text, True, 0, True, "")
+                                               Assert.Equal(E.Text, Words(E.Locations(0).Wpos).Word)
+                                           End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeywordTestClickOnAWordHitsItAndScoresIt()
+        TestStart.Start()
+        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesKeywordtest, Chapters1To4, EnumGamesCrushOption.VerseBeginning)
+            Games.Show()
+            Dim Htags = CType(Field(Games, "KeywordtestHtag"), StructHtag())
+            Dim Center = Function(H As StructHtag) New Point(H.Rect.Left + H.Rect.Width \ 2, H.Rect.Top + H.Rect.Height \ 2)
+            Dim Words = Enumerable.Range(0, Htags.Length).Where(Function(Ix) Htags(Ix).Code = EnumHtagCode.Word).ToList
+            Assert.NotEmpty(Words)
+            Console.WriteLine(String.Join("|", Htags.Select(Function(H) H.Code.ToString & ":" & H.Text & ":" & H.Location.Wpos)))
+            For Each Ix In Words
+                Assert.Equal(Ix, HtagGraXy(Htags, 5, Center(Htags(Ix)).X, Center(Htags(Ix)).Y)(0))
+            Next
+            Dim IsKey = Function(Ix As Integer)
+                            Dim Keyword = TextData.Wordxs(ParseText(Htags(Ix).Text, True, 0, True, "")(1).WordxKey).Keyword
+                            Return Keyword > 0 And Keyword <= KeywordOccursHiliteLimit
+                        End Function
+            Dim Click = Sub(Ix As Integer) Run(Games, "PicKeywordtestText_MouseDown", Games.PicKeywordtestText, New MouseEventArgs(MouseButtons.Left, 1, Center(Htags(Ix)).X, Center(Htags(Ix)).Y, 0))
+            Click(Words.First(Function(Ix) Not IsKey(Ix)))
+            Assert.Equal({"0", "1"}, {Games.LabRight.Text, Games.LabWrong.Text})
+            Click(Words.First(IsKey))
+            Assert.Equal({"1", "1"}, {Games.LabRight.Text, Games.LabWrong.Text})
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(0)>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub CrushGivesEachShaftFourAnswersWithTheRightOneTagged(Optionx As Integer)
+        TestStart.Start()
+        Dim CrushOption = CType(Optionx, EnumGamesCrushOption)
+        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCrush, Chapters1To4, CrushOption)
+            Games.Show()
+            For Round As Integer = 1 To 3
+                For Shaft As Integer = 0 To 4
+                    Run(Games, "CrushNew", Shaft)
+                    Dim Entry = Games.PublicEntrys(CInt(Games.PanCrush.Controls("LabCrushWord" & Shaft).Tag))
+                    Dim Refx As Integer = Entry.Locations(0).Refx
+                    Dim Buttons = Enumerable.Range(0, 4).Select(Function(B) Games.PanCrush.Controls("ButCrush" & Shaft & "_" & B)).ToList
+                    Dim Texts = Buttons.Select(Function(B) B.Text).ToList
+                    Dim Right = Buttons.Where(Function(B) CStr(B.Tag) = "-1").Select(Function(B) B.Text).ToList
+                    Assert.NotEmpty(Right)
+                    Dim FirstWords As String = ""
+                    ParseGeneric(TextData.Verses(Refx).Text, 3, True, FirstWords)
+                    If CrushOption = EnumGamesCrushOption.VerseBeginning Then
+                        ' Other verses may begin alike; every button showing the answer is right.
+                        Assert.All(Right, Sub(Text) Assert.Equal(FirstWords, Text))
+                        Assert.Equal(Texts.OrderBy(Function(T) T, StringComparer.CurrentCulture), Texts)
+                    Else
+                        ' Four different chapters of the range in order, the entry's own the one right.
+                        Assert.Equal(TextData.Chapters(TextData.Verses(Refx).ChapterKey).Mini, Right.Single)
+                        Dim Chapterxs = Texts.Select(Function(T) ChapterChapterx(T)).ToList
+                        Assert.Equal({1, 2, 3, 4}, Chapterxs)
+                        Assert.Equal(If(CrushOption = EnumGamesCrushOption.VerseChapterId, FirstWords, Entry.Text), Games.PanCrush.Controls("LabCrushWord" & Shaft).Text)
+                    End If
+                Next
+            Next
+        End Using
+    End Sub
+
+End Class
