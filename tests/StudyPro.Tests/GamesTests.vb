@@ -64,7 +64,6 @@ Public Class GamesTests
             Dim Center = Function(H As StructHtag) New Point(H.Rect.Left + H.Rect.Width \ 2, H.Rect.Top + H.Rect.Height \ 2)
             Dim Words = Enumerable.Range(0, Htags.Length).Where(Function(Ix) Htags(Ix).Code = EnumHtagCode.Word).ToList
             Assert.NotEmpty(Words)
-            Console.WriteLine(String.Join("|", Htags.Select(Function(H) H.Code.ToString & ":" & H.Text & ":" & H.Location.Wpos)))
             For Each Ix In Words
                 Assert.Equal(Ix, HtagGraXy(Htags, 5, Center(Htags(Ix)).X, Center(Htags(Ix)).Y)(0))
             Next
@@ -73,9 +72,11 @@ Public Class GamesTests
                             Return Keyword > 0 And Keyword <= KeywordOccursHiliteLimit
                         End Function
             Dim Click = Sub(Ix As Integer) Run(Games, "PicKeywordtestText_MouseDown", Games.PicKeywordtestText, New MouseEventArgs(MouseButtons.Left, 1, Center(Htags(Ix)).X, Center(Htags(Ix)).Y, 0))
-            Click(Words.First(Function(Ix) Not IsKey(Ix)))
+            ' A scored word's htag loses its text, so both are chosen first.
+            Dim Key As Integer = Words.First(IsKey), Other As Integer = Words.First(Function(Ix) Not IsKey(Ix))
+            Click(Other)
             Assert.Equal({"0", "1"}, {Games.LabRight.Text, Games.LabWrong.Text})
-            Click(Words.First(IsKey))
+            Click(Key)
             Assert.Equal({"1", "1"}, {Games.LabRight.Text, Games.LabWrong.Text})
         End Using
     End Sub
@@ -90,7 +91,8 @@ Public Class GamesTests
         Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCrush, Chapters1To4, CrushOption)
             Games.Show()
             For Round As Integer = 1 To 3
-                For Shaft As Integer = 0 To 4
+                For Sx As Integer = 0 To 4
+                    Dim Shaft As Integer = Sx
                     Run(Games, "CrushNew", Shaft)
                     Dim Entry = Games.PublicEntrys(CInt(Games.PanCrush.Controls("LabCrushWord" & Shaft).Tag))
                     Dim Refx As Integer = Entry.Locations(0).Refx
