@@ -1,7 +1,7 @@
 -- StudyPro study questions (built to Sq-<ORG>.datadb beside StudyPro.exe by data/Data.targets, one per org).
 -- Refx = the text database's VerseKey.
 
-CREATE TABLE Control (ControlDriver TEXT NOT NULL, ControlTitle TEXT, ControlVersion INTEGER);
+CREATE TABLE Control (ControlDriver TEXT NOT NULL, ControlVersion TEXT, ControlTitle TEXT);
 
 -- SqQuestion: a "/" splits it; the list shows only the text after the first "/", the quiz both parts.
 -- SqAnswer: one answer a line (lines joined by a line feed), each line ">quote [Hb c:v]": the quote as it
@@ -12,7 +12,7 @@ CREATE TABLE Sq (SqKey INTEGER PRIMARY KEY, SqChapterx INTEGER NOT NULL, SqRefx 
 -- ============================================================================================
 -- The study questions on the sample text "Harbor" (every chapter has 12 verses: Refx = (C - 1) * 12 + N).
 -- ============================================================================================
-INSERT INTO Control (ControlDriver, ControlTitle, ControlVersion) VALUES ('Hb', 'Harbor', 1);
+INSERT INTO Control (ControlDriver, ControlVersion, ControlTitle) VALUES ('Hb', '1', 'Harbor');
 
 CREATE TEMP TABLE Q (C INTEGER, N INTEGER, Question TEXT, Answer TEXT);
 INSERT INTO Q (C, N, Question, Answer) VALUES

@@ -3,8 +3,9 @@
 -- Refx = VerseKey (1 up, in text order), Chapterx = ChapterKey (1 up), WordxKey = WordKey (1 up).
 -- Wpos = 1-based word position in the verse; Wlen = number of words.
 
--- The driver string ModSt.FileDriver("", False) returns; ModSql.SQLiteDbControlCheck compares it.
-CREATE TABLE Control (ControlDriver TEXT NOT NULL, ControlTitle TEXT, ControlVersion INTEGER);
+-- One row: the driver ModSt.FileDriver("", False) returns ("Hb"), which ModSql.SQLiteDbControlCheck compares,
+-- the version, and the text's title (TextData.Title).
+CREATE TABLE Control (ControlDriver TEXT NOT NULL, ControlVersion TEXT, ControlTitle TEXT);
 
 CREATE TABLE Chapter (ChapterKey INTEGER PRIMARY KEY, ChapterMini TEXT, ChapterFull TEXT,
   ChapterRefxLow INTEGER, ChapterRefxHigh INTEGER);
@@ -48,7 +49,7 @@ CREATE TABLE Breakdown (BreakdownKey INTEGER PRIMARY KEY, BreakdownTitle TEXT NO
 -- ============================================================================================
 -- The text: Harbor, 5 chapters of 12 verses (original writing).
 -- ============================================================================================
-INSERT INTO Control (ControlDriver, ControlTitle, ControlVersion) VALUES ('Hb', 'Harbor', 1);
+INSERT INTO Control (ControlDriver, ControlVersion, ControlTitle) VALUES ('Hb', '1', 'Harbor');
 
 CREATE TEMP TABLE V (C INTEGER, N INTEGER, T TEXT);
 INSERT INTO V (C, N, T) VALUES
@@ -115,7 +116,7 @@ INSERT INTO V (C, N, T) VALUES
 
 -- Verses in text order: VerseKey = Refx; VerseWords = the words only (upper case, no punctuation).
 INSERT INTO Verse (VerseKey, VerseChapterKey, VerseNbr, VerseRef, VerseText)
-  SELECT (C - 1) * 12 + N, C, N, 'Harbor ' || C || ':' || N, T FROM V ORDER BY C, N;
+  SELECT row_number() OVER (ORDER BY C, N), C, N, 'Harbor ' || C || ':' || N, T FROM V ORDER BY C, N;
 UPDATE Verse SET VerseWords = upper(VerseText);
 UPDATE Verse SET VerseWords = replace(replace(replace(replace(replace(VerseWords, ',', ' '), '.', ' '), ';', ' '), ':', ' '), '!', ' ');
 UPDATE Verse SET VerseWords = replace(replace(replace(replace(VerseWords, '?', ' '), '(', ' '), ')', ' '), '"', ' ');
@@ -206,7 +207,7 @@ CREATE TEMP TABLE MLPos AS
   UNION ALL
   SELECT *, P1 + instr(substr(W, P1 + 1), ' ' || Norm || ' ') AS P FROM MLAt WHERE instr(substr(W, P1 + 1), ' ' || Norm || ' ') > 0;
 INSERT INTO Manlist (ManlistListid, ManlistText, ManlistRefx, ManlistRefxTo, ManlistWpos, ManlistWlen)
-  SELECT Listid, Txt, Refx, coalesce((C2 - 1) * 12 + N2, 0),
+  SELECT Listid, Txt, Refx, coalesce((SELECT VerseKey FROM Verse WHERE VerseChapterKey = C2 AND VerseNbr = N2), 0),
     length(substr(W, 1, P)) - length(replace(substr(W, 1, P), ' ', '')),
     length(Norm) - length(replace(Norm, ' ', '')) + 1
   FROM MLPos ORDER BY Listid, Refx, P;

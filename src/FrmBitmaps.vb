@@ -6,8 +6,9 @@ Public Class FrmBitmaps
     Inherits Form
 
     Public Shared ReadOnly Iml16x16 As ImageList = ImageListMake(16,
-        "ChevronRight", "DecksCardsBookmark", "DecksCardsStatus", "DialogCancel_White", "SearchFullVerse0",
-        "SearchFullVerse1", "ShowAnswer", "SspPause", "SspStart", "SspStop")
+        {"ChevronRight", "DecksCardsBookmark", "DecksCardsStatus", "DialogCancel_White", "Memory", "MemoryConsec",
+         "SearchFullVerse0", "SearchFullVerse1", "ShowAnswer", "SspPause", "SspStart", "SspStop"}.Concat(
+        [Enum].GetNames(GetType(EnumListid)).Select(Function(Name) ListidImageKey(CType([Enum].Parse(GetType(EnumListid), Name), EnumListid)))).ToArray)
     Public Shared ReadOnly Iml32x32 As ImageList = ImageListMake(32,
         "Bulb", "DecksCards", "DecksCardsBookmark", "DecksCardsListAll", "DecksCardsListMissed", "DecksCardsRight",
         "DecksCardsShow", "DecksCardsWrong", "QuizRight", "QuizShow", "QuizWrong")

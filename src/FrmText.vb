@@ -26,8 +26,18 @@ Friend Class FrmText
         End If
     End Sub
 
+    ''' <summary>Shows the verse; and goes with the screen that owns it when that closes (Mono leaves owned windows open).</summary>
     Private Sub FrmText_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
-        If Me.Visible Then VerseShow()
+        If Not Me.Visible Then Exit Sub
+        VerseShow()
+        If Me.Owner IsNot Nothing Then
+            RemoveHandler Me.Owner.FormClosed, AddressOf Owner_FormClosed
+            AddHandler Me.Owner.FormClosed, AddressOf Owner_FormClosed
+        End If
+    End Sub
+
+    Private Sub Owner_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        Me.Dispose()
     End Sub
 
     ''' <summary>The reference in bold on the first line, the verse below it, both in the text font.</summary>

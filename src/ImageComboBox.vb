@@ -1,6 +1,6 @@
 ''' <summary>
-''' A combo box whose items (ImageComboBoxItem) are drawn with their image from ImageList before their
-''' text. The form sets DrawMode to OwnerDrawFixed.
+''' A combo box whose items (ImageComboBoxItem) are drawn with their image from ImageList (when they have
+''' one) before their text. The form sets DrawMode to OwnerDrawFixed.
 ''' </summary>
 Public Class ImageComboBox
     Inherits ComboBox
@@ -16,8 +16,8 @@ Public Class ImageComboBox
                 Dim ImageIndex As Integer = DirectCast(Item, ImageComboBoxItem).ImageIndex
                 If ImageIndex >= 0 AndAlso ImageIndex < ImageList.Images.Count Then
                     ImageList.Draw(e.Graphics, Left, e.Bounds.Top + (e.Bounds.Height - ImageList.ImageSize.Height) \ 2, ImageIndex)
+                    Left += ImageList.ImageSize.Width + 2
                 End If
-                Left += ImageList.ImageSize.Width + 2
             End If
             TextRenderer.DrawText(e.Graphics, Item.ToString, e.Font, New Rectangle(Left, e.Bounds.Top, e.Bounds.Right - Left, e.Bounds.Height),
                                   e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis)

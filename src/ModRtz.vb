@@ -72,18 +72,12 @@ Module ModRtz
     Public Function RtfFontTable(RtzFlag As Boolean) As String
         Dim Table As String = "{\fonttbl"
         For Fontx As Integer = 0 To ModSettings.SettingsFonts.GetUpperBound(1)
-            Dim Name As String = RtzFont(Fontx).Name
+            Dim Name As String = ModSettings.SettingsFonts(0, Fontx).Font.Name
             Table &= "{\f" & Fontx & "\fnil" & If(Name.StartsWith("Wingdings") Or Name = "Symbol", "\fcharset2", "") & " " & Name & ";}"
         Next
         Table &= "}"
         If RtzFlag Then Table = System.Text.RegularExpressions.Regex.Replace(Table, "\\([a-z]+[0-9]*) ?", "├$1┤")
         Return Table
-    End Function
-
-    ''' <summary>Settings font Fontx; the text font (slot 1) stands in for an empty slot.</summary>
-    Friend Function RtzFont(Fontx As Integer) As Font
-        If Fontx < 0 Or Fontx > ModSettings.SettingsFonts.GetUpperBound(1) OrElse ModSettings.SettingsFonts(0, Fontx).Font Is Nothing Then Fontx = 1
-        Return ModSettings.SettingsFonts(0, Fontx).Font
     End Function
 
     ''' <summary>The RTF colour table of the settings colours: \cfN is SettingsColors(0, N).</summary>

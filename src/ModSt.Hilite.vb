@@ -156,7 +156,6 @@ Partial Module ModSt
         Dim Hits As New List(Of KeyValuePair(Of Integer, Integer))
         For Htagx As Integer = 0 To Htags.GetUpperBound(0)
             Dim R As Rectangle = Htags(Htagx).Rect
-            If R.Width = 0 And R.Height = 0 Then Continue For
             Dim Dx As Integer = Math.Max(0, Math.Max(R.Left - X, X - (R.Right - 1)))
             Dim Dy As Integer = Math.Max(0, Math.Max(R.Top - Y, Y - (R.Bottom - 1)))
             If Dx <= Slop And Dy <= Slop Then Hits.Add(New KeyValuePair(Of Integer, Integer)(Htagx, Dx * Dx + Dy * Dy))
@@ -250,7 +249,7 @@ Partial Module ModSt
 
         Public Sub New(Width As Integer)
             Me.Width = Width
-            St.Fontx = 1 : St.Size = ModRtz.RtzFont(1).Size : St.Fore = Color.Black : St.Back = Color.Empty
+            St.Fontx = 1 : St.Size = ModSettings.SettingsFonts(0, 1).Font.Size : St.Fore = Color.Black : St.Back = Color.Empty
             Fmt = CType(StringFormat.GenericTypographic.Clone, StringFormat)
             Fmt.FormatFlags = Fmt.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
             G = Graphics.FromImage(Measure)
@@ -294,7 +293,7 @@ Partial Module ModSt
             Flush()
             Select Case Name
                 Case "f" : St.Fontx = N
-                Case "fs" : St.Size = If(N > 0, N / 2.0F, ModRtz.RtzFont(1).Size)
+                Case "fs" : St.Size = If(N > 0, N / 2.0F, ModSettings.SettingsFonts(0, 1).Font.Size)
                 Case "b" : St.Bold = Not Numbered Or N <> 0
                 Case "i" : St.Italic = Not Numbered Or N <> 0
                 Case "ul" : St.Underline = Not Numbered Or N <> 0
@@ -325,12 +324,11 @@ Partial Module ModSt
         End Sub
 
         Private Function SettingsColor(Colorx As Integer) As Color
-            If Colorx < 0 Or Colorx > ModSettings.SettingsColors.GetUpperBound(1) Then Return Color.Black
             Return ModSettings.SettingsColors(0, Colorx).Color
         End Function
 
         Private Function CurFont() As Font
-            Dim Base As Font = ModRtz.RtzFont(St.Fontx)
+            Dim Base As Font = ModSettings.SettingsFonts(0, St.Fontx).Font
             Dim FStyle As FontStyle = Base.Style Or If(St.Bold, FontStyle.Bold, 0) Or If(St.Italic, FontStyle.Italic, 0) Or If(St.Underline, FontStyle.Underline, 0)
             Dim Key As String = Base.Name & "|" & St.Size & "|" & CInt(FStyle)
             Dim Fnt As Font = Nothing

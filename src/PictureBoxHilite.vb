@@ -55,16 +55,11 @@ Public Class PictureBoxHilite
     Private Sub PicText_MouseMove(sender As Object, e As MouseEventArgs) Handles PicText.MouseMove
         Dim Hits() As Integer = ModSt.HtagGraXy(Htags, 0, e.X, e.Y)
         Dim Names As New List(Of String)
-        Dim Hand As Boolean = False
         If Hits IsNot Nothing Then
             For Each Hit As Integer In Hits
-                Select Case Htags(Hit).Code
-                    Case ModRtz.EnumHtagCode.Verse : Hand = True
-                    Case ModRtz.EnumHtagCode.List : If Not Names.Contains(Htags(Hit).Text) Then Names.Add(Htags(Hit).Text)
-                End Select
+                If Htags(Hit).Code = ModRtz.EnumHtagCode.List And Not Names.Contains(Htags(Hit).Text) Then Names.Add(Htags(Hit).Text)
             Next
         End If
-        PicText.Cursor = If(Hand, Cursors.Hand, Cursors.Default)
         Dim Tip As String = String.Join(", ", Names)
         If TtpHtag.GetToolTip(PicText) <> Tip Then TtpHtag.SetToolTip(PicText, Tip)
     End Sub

@@ -1,4 +1,8 @@
-''' <summary>The reader (FrmScripture), the commentary's saved chapter and the verse lookup window, on the sample text.</summary>
+''' <summary>
+''' The reader (FrmScripture), the commentary's saved chapter and hot verses, and the verse lookup window,
+''' on the sample text. They run alone, not beside other classes: one turns ForceBreakdownMode on for a while.
+''' </summary>
+<Collection("Reader")>
 Public Class ReaderTests
 
     Public Sub New()
@@ -10,6 +14,14 @@ Public Class ReaderTests
         Application.DoEvents()
         Return Frm
     End Function
+
+    ''' <summary>A click on character Posi of Rtx as the user makes it: the caret goes there, then MouseDown.</summary>
+    Private Shared Sub Click(Rtx As RichTextBox, Posi As Integer)
+        Dim Pt As Point = Rtx.GetPositionFromCharIndex(Posi)
+        Rtx.Select(Posi, 1)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+            Rtx, {New MouseEventArgs(MouseButtons.Left, 1, Pt.X + 2, Pt.Y + 2, 0)})
+    End Sub
 
     <Fact>
     Public Sub TextxPopTagsChaptersWithTheirSectionsAndChecksTheSavedOne()
@@ -30,6 +42,23 @@ Public Class ReaderTests
     End Sub
 
     <Fact>
+    Public Sub BreakdownModeListsTheUnitsAndShowsTheSavedOne()
+        SettingsRanges(0, EnumSettingsRanges.BreakdownMode).Bool = True
+        SettingsRanges(0, EnumSettingsRanges.Textx).Int = 2
+        Try
+            Dim Frm = Shown(New FrmScripture)
+            Assert.Equal(TextData.Breakdowns.Select(Function(B) B.Title), Frm.LsvExTextx.Items.Cast(Of ListViewItem).Select(Function(Lvi) Lvi.Text))
+            Assert.Equal("2", CStr(Frm.LsvExTextx.CheckedItems(0).Tag))
+            ' Unit 2 ("Page 3") starts at 2:1.
+            Dim Caret As Integer = Frm.RtxExScripture.SelectionStart
+            Assert.Equal(Frm.RtxExScripture.Find("1 On the third day"), Caret)
+            Frm.Close()
+        Finally
+            SettingsRanges(0, EnumSettingsRanges.BreakdownMode).Bool = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TextxToRangeGivesTheVersesOfAChapterASectionOrABreakdownUnit()
         Dim Chapter2 = TextxToRange("C~2~3")
         Assert.Equal({13, 24}, {Chapter2.CustomRefxLow, Chapter2.CustomRefxHigh})
@@ -46,20 +75,34 @@ Public Class ReaderTests
         Dim Frm = Shown(New FrmScripture)
         Dim Rtx = Frm.RtxExScripture
         Assert.Equal("S~3~4", CStr(Frm.LsvExTextx.CheckedItems(0).Tag))
-        Assert.Equal(13, Rtx.GetLineFromCharIndex(Rtx.Find("1 On the third day")) - Rtx.GetLineFromCharIndex(Rtx.Find("Harbor 2")) + 12)
+        ' The text is shown at the saved section's first verse (2:1).
+        Dim Caret As Integer = Rtx.SelectionStart
+        Assert.Equal(Rtx.Find("1 On the third day"), Caret)
         Assert.True(Rtx.Find("Harbor " & DemoChapterMax) > 0)
         Assert.Equal(-1, Rtx.Find("Harbor " & DemoChapterMax + 1))
 
         ' Hovering: "Marin" in 1:1 is on the People list; the word before it on none.
         Dim Htags = StudyTextRtxEx(Rtx, 1, 0, New List(Of Integer))
         Dim Posi As Integer = Rtx.Find("Marin")
+        Dim Pt As Point = Rtx.GetPositionFromCharIndex(Posi + 2)
+        Assert.Equal(Posi + 2, RtxXySelstart(Rtx, Pt.X + 1, Pt.Y + 1))
         Dim Found = HtagRtxFind(Rtx, Posi + 2, Htags, EnumHtagCode.List)
         Assert.Equal("People", ModSt.HtagPop(Htags, Found))
         Assert.Equal("Marin", Rtx.Text.Substring(Htags(Found(0)).Selstart, Htags(Found(0)).Sellength))
         Assert.Null(HtagRtxFind(Rtx, Posi - 2, Htags, EnumHtagCode.List))
+        ' The pointer on the name shows its lists; off it the tooltip goes; back on, it comes again.
+        Dim Before As Point = Rtx.GetPositionFromCharIndex(Posi - 2)
+        For Each P As Point In {Pt, Before, Pt}
+            GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                Rtx, {New MouseEventArgs(MouseButtons.None, 0, P.X + 1, P.Y + 1, 0)})
+            Assert.Equal(P = Pt, Frm.TtpHtag.Active)
+        Next
+        Assert.Equal("People", Frm.TtpHtag.Tag)
 
-        ' Checking chapter 3 is saved on close and comes back.
+        ' Checking chapter 3 shows its heading; it is saved on close and comes back.
         Frm.LsvExTextx.Items.Cast(Of ListViewItem).First(Function(Lvi) CStr(Lvi.Tag).StartsWith("C~3~")).Checked = True
+        Caret = Rtx.SelectionStart
+        Assert.Equal(Rtx.Find("Harbor 3"), Caret)
         Frm.Close()
         Dim Again = Shown(New FrmScripture)
         Assert.StartsWith("C~3~", CStr(Again.LsvExTextx.CheckedItems(0).Tag))
@@ -74,6 +117,15 @@ Public Class ReaderTests
         Frm.Close()
         Dim Again = Shown(New FrmCommentary)
         Assert.Equal(3, Again.LsvTextx.CheckedItems(0).Index)
+
+        ' Chapter 2: its hot verse number "1" (2:1) opens the verse window; its plain commentary does not.
+        Dim Rtx = Again.RtxCommentary
+        Click(Rtx, Rtx.Find("Marin was right") - 2)
+        Dim Lookup = Application.OpenForms.OfType(Of FrmText).Single(Function(F) F.Owner Is Again)
+        Assert.Equal(13, Lookup.PublicRefx)
+        Lookup.Hide()
+        Click(Rtx, Rtx.Find("tests every person"))
+        Assert.False(Lookup.Visible)
         Again.Close()
     End Sub
 
@@ -93,4 +145,8 @@ Public Class ReaderTests
         Owner.Dispose()
     End Sub
 
+End Class
+
+<CollectionDefinition("Reader", DisableParallelization:=True)>
+Public Class ReaderCollection
 End Class
