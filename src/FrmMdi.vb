@@ -36,7 +36,7 @@ Friend Class FrmMdi
     Private Shared ReadOnly ToolTitles As New Dictionary(Of EnumTool, String) From {
         {EnumTool.Scripture, "&Scripture"}, {EnumTool.Search, "S&earch"}, {EnumTool.Lists, "&Lists"},
         {EnumTool.Jump, "&Jump"}, {EnumTool.AnalysisChapter, "&Chapter Analysis"}, {EnumTool.Quote, "&Quote"},
-        {EnumTool.Sq, "Study &Questions"}, {EnumTool.Commentary, "C&ommentary"}, {EnumTool.Decks, "&Decks"},
+        {EnumTool.Sq, "S&tudy Questions"}, {EnumTool.Commentary, "C&ommentary"}, {EnumTool.Decks, "&Decks"},
         {EnumTool.GamesKeywordtest, "&Keyword Test"}, {EnumTool.GamesChapterid, "&Chapter ID"},
         {EnumTool.GamesCatchem, "C&atch'em"}, {EnumTool.GamesCrush, "C&rush"}, {EnumTool.GamesBounce, "&Bounce"}}
 

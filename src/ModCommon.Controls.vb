@@ -23,6 +23,8 @@ Partial Module ModCommon
     ''' </summary>
     Public Sub LsvColWidth(Lsv As ListView, Col As Object, ScrollBar As Boolean)
         Dim Column As ColumnHeader = Lsv.Columns(Col)
+        ' A form's Resize runs while its designer code sets its size, before the columns are added.
+        If Column Is Nothing Then Exit Sub
         Dim Width As Integer = Lsv.ClientSize.Width - If(ScrollBar, SystemInformation.VerticalScrollBarWidth, 0)
         For Each Other As ColumnHeader In Lsv.Columns
             If Other IsNot Column Then Width -= Other.Width
