@@ -366,15 +366,22 @@ Partial Module ModSt
     ''' <summary>
     ''' The WHERE clause (or "") that follows "FROM Verse" to pick Range's verses (its memory filter too)
     ''' that hold the Keys: any key, or all of them with AllKeys. A key is a run of words, upper case,
-    ''' "*" standing for any letters; it matches whole words of VerseWords, punctuation aside.
+    ''' "*" standing for any letters; it matches whole words of the verse, punctuation aside.
     ''' </summary>
+    Private Function VerseHolds(Refx As Integer, KeyWords As String) As Boolean
+        Dim Wpos, Wlen As Integer
+        Return IndexOfRawwords(0, TextData.Verses(Refx).Text, KeyWords, Wpos, Wlen, 0) >= 0
+    End Function
+
     Public Function VerseDbreadPattern(Range As StructRange, Keys As List(Of String), AllKeys As Boolean) As String
         Dim KeyConds As New List(Of String)
         If Keys IsNot Nothing Then
             For Each Key As String In Keys
                 If Key.Trim = "" Then Continue For
-                ' Keys hold only letters, digits, apostrophes and "*"; the apostrophe is doubled for SQL.
-                KeyConds.Add("(' ' || VerseWords || ' ') LIKE '% " & Key.Trim.ToUpper.Replace("'", "''").Replace("*", "%") & " %'")
+                ' The verses that hold the key are found in TextData, so no text of the key enters the SQL.
+                Dim KeyWords As String = Key.Trim.ToUpper
+                Dim Refxs = Enumerable.Range(1, TextData.Verses.GetUpperBound(0)).Where(Function(Refx) VerseHolds(Refx, KeyWords))
+                KeyConds.Add("VerseKey IN (" & String.Join(",", Refxs.Select(Function(Refx) Refx.ToString).DefaultIfEmpty("0")) & ")")
             Next
         End If
         Dim Conds As New List(Of String)
@@ -427,13 +434,13 @@ Partial Module ModSt
         If RangeCond <> "" Then
             Sql &= If(EntryPerOccurrence, " AND " & RangeCond, " AND WordKey IN (SELECT ConcordWordxKey FROM Concord WHERE " & RangeCond & ")")
         End If
-        If WordxKey > 0 Then Sql &= " AND WordKey = " & WordxKey.ToString
+        If WordxKey > 0 Then Sql &= " AND WordKey = ?"
         Sql &= " ORDER BY " & If(SortOrder = EnumSortOrder.Alpha, "WordText, ", "") & "ConcordRefx, ConcordWpos"
 
         Dim Entrys As New List(Of StructEntry)
         Dim Locations As New Dictionary(Of Integer, List(Of StructLocation))
         Using Conn As SQLiteConnection = SQLiteConn(FileSt(True))
-            Using Dr As SQLiteDataReader = SQLiteDr(Conn, Sql)
+            Using Dr As SQLiteDataReader = StDr(Conn, Sql, If(WordxKey > 0, {CObj(WordxKey)}, {}))
                 Do While Dr.Read()
                     Dim Wordx As Integer = CInt(SqlGetValueInt(Dr, "WordKey"))
                     Dim Location As New StructLocation With {.Refx = CInt(SqlGetValueInt(Dr, "ConcordRefx")), .Wpos = CInt(SqlGetValueInt(Dr, "ConcordWpos")), .Wlen = 1}
