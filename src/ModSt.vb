@@ -251,7 +251,6 @@ Partial Module ModSt
     ''' words and breakdown units; then the range settings, whose defaults depend on the text.
     ''' </summary>
     Public Sub TextStart()
-        SQLiteDbControlCheck(FileDriver("", False), "", FileSt(False), True, True, True, Nothing, "", "")
         Dim Count As Integer
         Using Conn As SQLiteConnection = SQLiteConn(FileSt(False))
             Using Dr As SQLiteDataReader = SQLiteDr(Conn, "SELECT ControlTitle FROM Control")
