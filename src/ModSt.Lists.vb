@@ -191,16 +191,7 @@ Partial Module ModSt
 
     ''' <summary>A verse's reference without its book, "1:3", or a span "1:3-5" / "1:9-2:2".</summary>
     Private Function ListsRefShort(Refx As Integer, RefxTo As Integer) As String
-        Dim Ref As String = TextData.Verses(Refx).Ref
-        Ref = Ref.Substring(Ref.LastIndexOf(" "c) + 1)
-        If RefxTo > Refx Then
-            If TextData.Verses(RefxTo).ChapterKey = TextData.Verses(Refx).ChapterKey Then
-                Ref &= "-" & TextData.Verses(RefxTo).Vnbr
-            Else
-                Ref &= "-" & ListsRefShort(RefxTo, 0)
-            End If
-        End If
-        Return Ref
+        Return TextData.Verses(Refx).ChapterKey & ":" & RefxFormat(Refx, RefxTo, EnumRefStyle.VerseNbr)
     End Function
 #End Region
 
