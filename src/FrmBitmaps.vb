@@ -6,11 +6,13 @@ Public Class FrmBitmaps
     Inherits Form
 
     Public Shared ReadOnly Iml16x16 As ImageList = ImageListMake(16,
-        {"ChevronRight", "DecksCardsBookmark", "DecksCardsStatus", "DialogCancel_White", "Memory", "MemoryConsec",
-         "SearchFullVerse0", "SearchFullVerse1", "ShowAnswer", "SspPause", "SspStart", "SspStop"}.Concat(
+        {"Checkbox0.png", "Checkbox1.png", "ChevronRight", "DecksCardsBookmark", "DecksCardsBookmarkNone", "DecksCardsStatus",
+         "DecksCardsStatusDoneRight", "DecksCardsStatusDoneWrong", "DecksCardsStatusMissed", "DecksCardsStatusPending",
+         "DialogCancel_White", "Memory", "MemoryConsec", "QuizRightMissed", "SearchFullVerse0", "SearchFullVerse1",
+         "ShowAnswer", "SspPause", "SspStart", "SspStop"}.Concat(
         [Enum].GetNames(GetType(EnumListid)).Select(Function(Name) ListidImageKey(CType([Enum].Parse(GetType(EnumListid), Name), EnumListid)))).ToArray)
     Public Shared ReadOnly Iml32x32 As ImageList = ImageListMake(32,
-        "Bulb", "DecksCards", "DecksCardsBookmark", "DecksCardsListAll", "DecksCardsListMissed", "DecksCardsRight",
+        "Bulb", "Bulb0", "Bulb1", "DecksCards", "DecksCardsBookmark", "DecksCardsListAll", "DecksCardsListMissed", "DecksCardsRight",
         "DecksCardsShow", "DecksCardsWrong", "QuizRight", "QuizShow", "QuizWrong")
     Public Shared ReadOnly Iml64x64 As ImageList = ImageListMake(64, "Search_64.png")
 

@@ -75,7 +75,10 @@ Friend Class FrmMdi
         Child.Show()
     End Sub
 
-    ''' <summary>Opens what FrmDecks chose: the cards quiz, or the list of all, missed or bookmarked cards.</summary>
+    ''' <summary>
+    ''' Opens what FrmDecks chose: the cards quiz, or the list of all, missed (Missed or DoneWrong, as the deck
+    ''' list counts them) or bookmarked cards; a kind with no cards opens nothing and says so.
+    ''' </summary>
     Public Sub DecksOpen(Tool As EnumTool, File As String, Title As String)
         If Tool = EnumTool.DecksCards Then
             ChildShow(New FrmDecksCards With {.PublicFile = File, .PublicTitle = Title})
@@ -84,10 +87,11 @@ Friend Class FrmMdi
         Dim Datas As StructDecksCardsData() = DecksCardsFileDataRead(File)
         Select Case Tool
             Case EnumTool.DecksListMissed
-                Datas = Datas.Where(Function(Card) Card.Status = EnumDecksCardsStatus.Missed).ToArray
+                Datas = Datas.Where(Function(Card) Card.Status = EnumDecksCardsStatus.Missed Or Card.Status = EnumDecksCardsStatus.DoneWrong).ToArray
             Case EnumTool.DecksListBookmarked
                 Datas = Datas.Where(Function(Card) Card.Bookmark).ToArray
         End Select
+        If Datas.Length = 0 Then UpdateMessage(True, "No cards to list.", True) : Exit Sub
         ChildShow(New FrmDecksList With {.PublicFile = File, .PublicTitle = Title,
                                           .PublicCardsInfo = DecksCardsFileInfoRead(File), .PublicCardsDatas = Datas})
     End Sub

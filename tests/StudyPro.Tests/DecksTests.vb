@@ -111,16 +111,20 @@ Public Class DecksTests
     End Sub
 
     <Fact>
-    Public Sub ListMissedShowsTheMissedCardsAndClosingRecountsTheDeck()
-        Dim Mdi As New FrmMdi
+    Public Sub ListMissedShowsTheCardsTheDeckCountsAsMissedAndAKindWithNoCardsOpensNothing()
+        Dim Mdi As FrmMdi = StudyPro.My.MyProject.Forms.FrmMdi
         DeckAdd(EnumListid.Verse, "")
         Dim File As String = DeckFiles.Single
+        Mdi.Show()
+        ' A new deck has no missed card: no list opens, and the status bar says so.
+        Mdi.DecksOpen(EnumTool.DecksListMissed, File, "Hb / Verses")
+        Assert.Empty(Mdi.MdiChildren)
+        Assert.Equal("No cards to list.", Mdi.LabStatusMessage.Text)
         Dim Datas = DecksCardsFileDataRead(File)
         Datas(4).Status = EnumDecksCardsStatus.Missed
-        Datas(9).Status = EnumDecksCardsStatus.Missed
+        Datas(9).Status = EnumDecksCardsStatus.DoneWrong
         Datas(9).Bookmark = True
         DecksCardsFileDataWrite(File, Datas, -1)
-        Mdi.Show()
         Mdi.DecksOpen(EnumTool.DecksListMissed, File, "Hb / Verses")
 
         Dim List = Mdi.MdiChildren.OfType(Of FrmDecksList).Single
@@ -134,7 +138,7 @@ Public Class DecksTests
         Assert.True(Read(4).Bookmark)
         List.Close()
         Dim Info = DecksCardsFileInfoRead(File)
-        Assert.Equal({1, 0, 1, 2}, {Info.DoneRightCount, Info.DoneWrongCount, Info.MissedCount, Info.BookmarkedCount})
+        Assert.Equal({1, 1, 0, 2}, {Info.DoneRightCount, Info.DoneWrongCount, Info.MissedCount, Info.BookmarkedCount})
 
         Mdi.DecksOpen(EnumTool.DecksListBookmarked, File, "Hb / Verses")
         Assert.Equal(2, Mdi.MdiChildren.OfType(Of FrmDecksList).Single.LsvExItems.Items.Count)
