@@ -33,6 +33,7 @@ INSERT INTO Q (C, N, Question, Answer) VALUES
 (4, 5, 'Where was the second light?', '>at the end of the pier [Hb 4:5]'),
 (4, 7, 'Harbor 4:7 - /What did the Swallow come through?', '>the gap between the Gray Rocks [Hb 4:7]'),
 (4, 9, 'Where did they pull the boat?', '>onto the sand [Hb 4:9]'),
+(4, 12, 'Why did the brother and the sister say nothing more?', '>for there was nothing more to say [Hb 4:12]'),
 (5, 2, 'Where had Captain Ordo sailed?', '>to Ashford and back [Hb 5:2]'),
 (5, 7, 'What did the council of Saltmere ask Marin to keep?', '>both the harbor and the light [Hb 5:7]'),
 (5, 9, 'Harbor 5:9 - /How old was Elsa, and what was she like?', '>nine years old [Hb 5:9]' || char(10) || '>quick and careful [Hb 5:9]'),

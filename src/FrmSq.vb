@@ -63,6 +63,7 @@ Public Class FrmSq
     Private Sub ButNext_Click(sender As Object, e As EventArgs) Handles ButNext.Click
         Dim i As Object = Me.GrdSq.SelectedRows(0).Index
         ' After the last row, the selection wraps around to the first.
+        Me.GrdSq.ClearSelection()
         If i < Me.GrdSq.Rows.Count - 1 Then
             Me.GrdSq.Rows(i + 1).Selected = True
         Else

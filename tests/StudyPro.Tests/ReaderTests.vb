@@ -130,6 +130,26 @@ Public Class ReaderTests
     End Sub
 
     <Fact>
+    Public Sub StudyQuestionsListAChaptersQuestionsAndNextWrapsToTheFirstAgainAndAgain()
+        Dim Frm = Shown(New FrmSq)
+        ' Every chapter and section the screen offers has questions.
+        For Index As Integer = 0 To Frm.CboTextx.Items.Count - 1
+            Frm.CboTextx.SelectedIndex = Index
+            Assert.NotEqual(0, Frm.GrdSq.Rows.Count)
+        Next
+        Frm.CboTextx.SelectedIndex = Frm.CboTextx.Items.Cast(Of MyListBoxItem).ToList.FindIndex(Function(Item) CStr(Item.Tag).StartsWith("C~3~"))
+        Dim Questions = SqDbread(New StructRange With {.Chapters = "3"})
+        Assert.Equal(Questions.Select(Function(Sq) Sq.Question.Substring(Sq.Question.IndexOf("/") + 1)),
+                     Frm.GrdSq.Rows.Cast(Of DataGridViewRow).Select(Function(Row) CStr(Row.Cells("Question").Value).Split({"  ("}, StringSplitOptions.None)(0)))
+        ' The first question is selected; Next selects the following one alone, and after the last the first, twice round.
+        For Clicks As Integer = 0 To 2 * Questions.Length
+            If Clicks > 0 Then Frm.ButNext.PerformClick()
+            Assert.Equal({Clicks Mod Questions.Length}, Frm.GrdSq.SelectedRows.Cast(Of DataGridViewRow).Select(Function(Row) Row.Index))
+        Next
+        Frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub TheVerseWindowShowsTheVerseAndClosingOnlyHidesIt()
         Dim Owner = Shown(New Form)
         Dim Lookup As New FrmText With {.Owner = Owner}
