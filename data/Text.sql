@@ -10,8 +10,8 @@ CREATE TABLE Control (ControlDriver TEXT NOT NULL, ControlVersion TEXT, ControlT
 CREATE TABLE Chapter (ChapterKey INTEGER PRIMARY KEY, ChapterMini TEXT, ChapterFull TEXT,
   ChapterRefxLow INTEGER, ChapterRefxHigh INTEGER);
 
--- VerseRef "Harbor 1:1"; VerseWords: the verse's words only (upper case, single spaces, no punctuation), for
--- phrase patterns; VerseMemory: 1 = a memory verse (the range filter Memory).
+-- VerseRef "Harbor 1:1"; VerseWords: the verse's words only (upper case, single spaces, no punctuation), from
+-- which the words and the concordance below are split; VerseMemory: 1 = a memory verse (the range filter Memory).
 CREATE TABLE Verse (VerseKey INTEGER PRIMARY KEY, VerseChapterKey INTEGER NOT NULL, VerseNbr INTEGER NOT NULL,
   VerseRef TEXT, VerseText TEXT NOT NULL, VerseWords TEXT, VerseMemory INTEGER NOT NULL DEFAULT 0);
 

@@ -105,7 +105,7 @@ Module ModSettings
         SettingsField(0, SettingsGlobal, EnumSettingsGlobal.SoundRight, EnumSettingsType.Str, Media & "tada.wav")
         SettingsField(0, SettingsGlobal, EnumSettingsGlobal.SoundWrong, EnumSettingsType.Str, Media & "chord.wav")
         SettingsField(0, SettingsGlobal, EnumSettingsGlobal.SoundNeutral, EnumSettingsType.Str, Media & "ding.wav")
-        ' The speech device may be silent (DESIGN.md), so the cards do not rely on it by default.
+        ' The speech device may be silent (the stand-in makes no sound), so the cards do not rely on it by default.
         SettingsField(0, SettingsGlobal, EnumSettingsGlobal.Speech, EnumSettingsType.Bool, False)
         SettingsField(0, SettingsGlobal, EnumSettingsGlobal.SpeechVolume, EnumSettingsType.Int, 100)
         SettingsField(0, SettingsGlobal, EnumSettingsGlobal.SpeechRate, EnumSettingsType.Int, 0)

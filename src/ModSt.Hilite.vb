@@ -8,7 +8,7 @@ Partial Module ModSt
 
 #Region "SECTION HILITE"
     Private Const HtagEnd As String = "├☺htagend┤"
-    ''' <summary>The hand-made lists whose names a word's list htag shows.</summary>
+    ''' <summary>The hand-made lists whose names a word's list htag shows, in the pictures and in the reader's hover tags.</summary>
     Private ReadOnly HtagListids() As EnumListid = {EnumListid.ProperPeople, EnumListid.ProperPlaces, EnumListid.Parentheticals, EnumListid.Exclamations, EnumListid.Questions, EnumListid.OldTestaments}
 
     ''' <summary>

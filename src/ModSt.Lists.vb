@@ -162,24 +162,14 @@ Partial Module ModSt
         Return Results.OrderBy(Function(E) E.DisplaySort, StringComparer.Ordinal).ToList
     End Function
 
-    ''' <summary>
-    ''' The sections that start in the range, in text order: each runs to its RefxTo, or else to the
-    ''' verse before the next section or its chapter's end, shown as "1:1-9".
-    ''' </summary>
+    ''' <summary>The sections that start in the range, in text order: each runs to its RefxTo, shown as "1:1-9".</summary>
     Public Function ListsFindSections(Range As StructRange) As List(Of StructEntry)
         Dim Results As New List(Of StructEntry)
         Dim Entrys() As StructEntry = ManlistDbread(Range, {EnumListid.Sections}, EnumSortOrder.Chrono, 0, 0, 0, "", False, False, False, False, False)
         If Entrys Is Nothing Then Return Results
-        Dim Starts As List(Of Integer) = ManlistDbread(New StructRange, {EnumListid.Sections}, EnumSortOrder.Chrono, 0, 0, 0, "", False, False, False, False, False).Select(Function(E) E.Locations(0).Refx).ToList
         For Each Entry As StructEntry In Entrys
             Dim Refx As Integer = Entry.Locations(0).Refx
             Dim RefxTo As Integer = Entry.Locations(0).RefxTo
-            If RefxTo = 0 Then
-                RefxTo = TextData.Chapters(TextData.Verses(Refx).ChapterKey).RefxHigh
-                For Each Start As Integer In Starts
-                    If Start > Refx AndAlso Start <= RefxTo Then RefxTo = Start - 1
-                Next
-            End If
             Entry.Listid = EnumListid.Sections
             Entry.TextDisplay = Entry.Text
             Entry.DisplayRefs = ListsRefShort(Refx, RefxTo)

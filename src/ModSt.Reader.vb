@@ -171,10 +171,6 @@ Partial Module ModSt
         Public Htags() As StructHtag
     End Class
 
-    ''' <summary>The lists whose entries get hover tags in the reader: the names and passages of the analysis.</summary>
-    Private ReadOnly StudyTextHtagListids() As EnumListid = {EnumListid.ProperPeople, EnumListid.ProperPlaces, EnumListid.Parentheticals,
-                                                             EnumListid.Exclamations, EnumListid.Questions, EnumListid.OldTestaments}
-
     ''' <summary>
     ''' Shows the study text in Rtx at the pick: the breakdown unit's first verse when Refxs holds its
     ''' verses, else section OsisS's first verse, else chapter OsisC's heading (nothing picked = the
@@ -221,15 +217,7 @@ Partial Module ModSt
         ' Plain text goes in escaped; each character of it is one character of the box's text.
         Dim Put = Sub(Codes As String, Text As String)
                       Codes = Codes.TrimEnd
-                      Rtf.Append("{" & Codes & If(Codes = "" OrElse Codes.EndsWith("}"), "", " "))
-                      For Each c As Char In Text
-                          Select Case c
-                              Case "\"c, "{"c, "}"c : Rtf.Append("\" & c)
-                              Case ChrW(0) To ChrW(127) : Rtf.Append(c)
-                              Case Else : Rtf.Append("\u" & (AscW(c) - If(AscW(c) > 32767, 65536, 0)) & "?")
-                          End Select
-                      Next
-                      Rtf.Append("}")
+                      Rtf.Append("{" & Codes & If(Codes = "" OrElse Codes.EndsWith("}"), "", " ") & RtfText(Text) & "}")
                       Posi += Text.Length
                   End Sub
         Dim VerseTexts(TextData.Verses.GetUpperBound(0)) As String
@@ -251,7 +239,7 @@ Partial Module ModSt
 
         ' Hover tags: an entry's words Wpos..Wpos+Wlen-1 found in its verse as the text parser splits it.
         Dim Htags As New List(Of StructHtag)
-        For Each Listid As EnumListid In StudyTextHtagListids
+        For Each Listid As EnumListid In HtagListids
             Dim Entrys() As StructEntry = ManlistDbread(New StructRange, {Listid}, EnumSortOrder.Chrono, 0, 0, 0, "", False, False, False, False, False)
             If Entrys Is Nothing Then Continue For
             For Each Entry As StructEntry In Entrys

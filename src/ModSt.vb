@@ -362,16 +362,17 @@ Partial Module ModSt
         Return Verses.ToArray
     End Function
 
-    ''' <summary>
-    ''' The WHERE clause (or "") that follows "FROM Verse" to pick Range's verses (its memory filter too)
-    ''' that hold the Keys: any key, or all of them with AllKeys. A key is a run of words, upper case,
-    ''' "*" standing for any letters; it matches whole words of the verse, punctuation aside.
-    ''' </summary>
+    ''' <summary>True when verse Refx holds the run of words KeyWords.</summary>
     Private Function VerseHolds(Refx As Integer, KeyWords As String) As Boolean
         Dim Wpos, Wlen As Integer
         Return IndexOfRawwords(0, TextData.Verses(Refx).Text, KeyWords, Wpos, Wlen, 0) >= 0
     End Function
 
+    ''' <summary>
+    ''' The WHERE clause (or "") that follows "FROM Verse" to pick Range's verses (its memory filter too)
+    ''' that hold the Keys: any key, or all of them with AllKeys. A key is a run of words, upper case,
+    ''' "*" standing for any letters; it matches whole words of the verse, punctuation aside.
+    ''' </summary>
     Public Function VerseDbreadPattern(Range As StructRange, Keys As List(Of String), AllKeys As Boolean) As String
         Dim KeyConds As New List(Of String)
         If Keys IsNot Nothing Then
@@ -420,26 +421,27 @@ Partial Module ModSt
     ''' </summary>
     Public Function KeywordDbread(Range As StructRange, Listid As EnumListid, OccursHiliteLimit As Integer, WordxKey As Integer, EntryPerOccurrence As Boolean, SortOrder As EnumSortOrder) As StructEntry()
         Dim ClassCond As String
+        Dim Values As New List(Of Object)
         Select Case Listid
             Case EnumListid.Keywords
-                ClassCond = "WordKeyword BETWEEN 1 AND " & If(OccursHiliteLimit > 0, OccursHiliteLimit, 4).ToString
+                ClassCond = "WordKeyword BETWEEN 1 AND ?" : Values.Add(If(OccursHiliteLimit > 0, OccursHiliteLimit, 4))
             Case EnumListid.Topics
-                ClassCond = "WordText IN (SELECT upper(ManlistText) FROM Manlist WHERE ManlistListid = " & CInt(EnumListid.Topics).ToString & ")"
+                ClassCond = "WordText IN (SELECT upper(ManlistText) FROM Manlist WHERE ManlistListid = ?)" : Values.Add(CInt(EnumListid.Topics))
             Case Else
-                ClassCond = "WordKeyword = " & (CInt(Listid) - CInt(EnumListid.Keywords)).ToString
+                ClassCond = "WordKeyword = ?" : Values.Add(CInt(Listid) - CInt(EnumListid.Keywords))
         End Select
         Dim RangeCond As String = RangeSql(Range, "ConcordRefx", True, True, False)
         Dim Sql As String = "SELECT WordKey, WordText, WordOccurs, ConcordRefx, ConcordWpos FROM Word JOIN Concord ON ConcordWordxKey = WordKey WHERE " & ClassCond
         If RangeCond <> "" Then
             Sql &= If(EntryPerOccurrence, " AND " & RangeCond, " AND WordKey IN (SELECT ConcordWordxKey FROM Concord WHERE " & RangeCond & ")")
         End If
-        If WordxKey > 0 Then Sql &= " AND WordKey = ?"
+        If WordxKey > 0 Then Sql &= " AND WordKey = ?" : Values.Add(WordxKey)
         Sql &= " ORDER BY " & If(SortOrder = EnumSortOrder.Alpha, "WordText, ", "") & "ConcordRefx, ConcordWpos"
 
         Dim Entrys As New List(Of StructEntry)
         Dim Locations As New Dictionary(Of Integer, List(Of StructLocation))
         Using Conn As SQLiteConnection = SQLiteConn(FileSt(True))
-            Using Dr As SQLiteDataReader = StDr(Conn, Sql, If(WordxKey > 0, {CObj(WordxKey)}, {}))
+            Using Dr As SQLiteDataReader = StDr(Conn, Sql, Values.ToArray)
                 Do While Dr.Read()
                     Dim Wordx As Integer = CInt(SqlGetValueInt(Dr, "WordKey"))
                     Dim Location As New StructLocation With {.Refx = CInt(SqlGetValueInt(Dr, "ConcordRefx")), .Wpos = CInt(SqlGetValueInt(Dr, "ConcordWpos")), .Wlen = 1}
@@ -475,10 +477,10 @@ Partial Module ModSt
     ''' </summary>
     Public Function ManlistDbread(Range As StructRange, Listids() As EnumListid, SortOrder As EnumSortOrder, Refx As Integer, Wpos As Integer, Max As Integer,
                                   Text As String, TextLike As Boolean, ShowProgress As Boolean, Distinct As Boolean, HiliteFill As Boolean, Descending As Boolean) As StructEntry()
-        Dim Conds As New List(Of String) From {"ManlistListid IN (" & String.Join(",", Listids.Select(Function(Listid) CInt(Listid).ToString)) & ")"}
+        Dim Conds As New List(Of String) From {"ManlistListid IN (" & String.Join(",", Listids.Select(Function(Listid) "?")) & ")"}
+        Dim Values As New List(Of Object)(Listids.Select(Function(Listid) CObj(CInt(Listid))))
         Dim RangeCond As String = RangeSql(Range, "ManlistRefx", True, True, False)
         If RangeCond <> "" Then Conds.Add(RangeCond)
-        Dim Values As New List(Of Object)
         If Refx > 0 Then Conds.Add("ManlistRefx = ?") : Values.Add(Refx)
         If Wpos > 0 Then Conds.Add("ManlistWpos = ?") : Values.Add(Wpos)
         If Text <> "" Then
@@ -489,7 +491,8 @@ Partial Module ModSt
         Dim Sql As String = "SELECT *, (SELECT COUNT(*) FROM Manlist M WHERE M.ManlistListid = Manlist.ManlistListid AND M.ManlistText = Manlist.ManlistText) AS Occurs FROM Manlist" &
             SqlWhere(String.Join(" AND ", Conds)) & " ORDER BY " &
             If(SortOrder = EnumSortOrder.Alpha, "ManlistText" & Dir & ", ", "") & "ManlistRefx" & Dir & ", ManlistWpos" & Dir & ", ManlistListid" &
-            If(Max > 0, " LIMIT " & Max.ToString, "")
+            If(Max > 0, " LIMIT ?", "")
+        If Max > 0 Then Values.Add(Max)
 
         Dim Entrys As New List(Of StructEntry)
         Dim Count As Integer
@@ -759,7 +762,7 @@ Partial Module ModSt
         End With
     End Function
 
-    ''' <summary>The range filter in words, as the organization Orgcodex calls it.</summary>
+    ''' <summary>The range filter in words, the same for every organization: "All verses" when off, else "Memory verses".</summary>
     Public Function RangeFilterSelectDescrip(Orgcodex As EnumOrgcodex, Filter As EnumRangeFilterSelect) As String
         If Filter = EnumRangeFilterSelect.Off Then Return "All verses"
         Return "Memory verses"
@@ -767,7 +770,8 @@ Partial Module ModSt
 
     ''' <summary>
     ''' The image (index in FrmBitmaps.Iml16x16) that marks a verse's range filter: "Memory" for a memory
-    ''' verse, "MemoryConsec" for one that carries on a run of memory verses; -1 for none.
+    ''' verse, "MemoryConsec" for one that carries on a run of memory verses; -1 for none. The same for
+    ''' every organization.
     ''' </summary>
     Public Function RangeFilterImageIndex(Orgcodex As EnumOrgcodex, Memory As EnumRangeFilter, MemoryConsec As Integer) As Integer
         If Memory <> EnumRangeFilter.Memory Then Return -1

@@ -8,16 +8,13 @@ Namespace System.Speech.Synthesis
     Public Enum SynthesizerState
         Ready
         Speaking
-        Paused
     End Enum
 
     Public Class SpeakProgressEventArgs
         Inherits EventArgs
         Public ReadOnly Property CharacterPosition As Integer
-        Public ReadOnly Property CharacterCount As Integer
-        Public ReadOnly Property Text As String
-        Public Sub New(Position As Integer, Count As Integer, Word As String)
-            CharacterPosition = Position : CharacterCount = Count : Text = Word
+        Public Sub New(Position As Integer)
+            CharacterPosition = Position
         End Sub
     End Class
 
@@ -73,7 +70,7 @@ Namespace System.Speech.Synthesis
             For Each Word In Words
                 If Cancel Then Exit For
                 If Word <> "" Then
-                    Dim Args As New SpeakProgressEventArgs(Position, Word.Length, Word)
+                    Dim Args As New SpeakProgressEventArgs(Position)
                     Raise(Sub() RaiseEvent SpeakProgress(Me, Args), Async)
                     ' A word takes longer at a slower rate.
                     If Async Then Thread.Sleep(Math.Max(10, 120 - Rate * 10))

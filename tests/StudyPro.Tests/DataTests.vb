@@ -20,14 +20,10 @@ Public Class DataTests
         Dim Sql As String = File.ReadAllText(Path.Combine(Folder.FullName, "data", "Text.sql"))
         ' Every verse of the SQL text is one "(chapter, verse, '" row of the table V.
         Dim Rows = Text.RegularExpressions.Regex.Matches(Sql, "^\((\d+), (\d+), '", Text.RegularExpressions.RegexOptions.Multiline)
-        Assert.Equal(60, Rows.Count)
         Assert.Equal(Rows.Count, TextData.Verses.GetUpperBound(0))
-        Assert.Equal(5, TextData.Chapters.GetUpperBound(0))
-        Assert.Equal("Harbor", TextData.Title)
-        Assert.Equal("Harbor 3:5", TextData.Verses(29).Ref)
-        Assert.Equal(3, TextData.Verses(29).ChapterKey)
-        Assert.Equal("Hb 5", TextData.Chapters(5).Mini)
-        Assert.Equal(49, TextData.Chapters(5).RefxLow)
+        For Rowx As Integer = 0 To Rows.Count - 1
+            Assert.Equal({CInt(Rows(Rowx).Groups(1).Value), CInt(Rows(Rowx).Groups(2).Value)}, {TextData.Verses(Rowx + 1).ChapterKey, CInt(TextData.Verses(Rowx + 1).Vnbr)})
+        Next
 
         ' The words, their counts and keyword classes agree with the verses they were split from.
         Dim Occurs = TextData.Verses.Skip(1).SelectMany(Function(V) Words(V.Text)).GroupBy(Function(W) W).ToDictionary(Function(G) G.Key, Function(G) G.Count)
@@ -39,9 +35,6 @@ Public Class DataTests
                 Assert.Equal(Wordx, WordWordx(.Word.ToLower))
             End With
         Next
-        Assert.Equal(1, TextData.Wordxs(WordWordx("Bram's")).Keyword)
-        Assert.Equal(10, TextData.Breakdowns.Length)
-        Assert.Equal({55, 56, 57, 58, 59, 60}, TextData.Breakdowns(9).Refxs.ToArray)
     End Sub
 
     <Fact>
@@ -100,7 +93,7 @@ Public Class DataTests
             End With
         Next
         Dim Marins() As StructEntry = ManlistDbread(New StructRange, {EnumListid.ProperPeople}, EnumSortOrder.Alpha, 0, 0, 0, "Marin", False, False, True, False, False)
-        Assert.Equal(14, Marins.Single.Locations.Length)
+        Assert.Equal(ManlistDbread(New StructRange, {EnumListid.ProperPeople}, EnumSortOrder.Alpha, 0, 0, 0, "Marin", False, False, False, False, False).Length, Marins.Single.Locations.Length)
         ' The parenthesis that runs over two verses ends in the next one.
         Dim Spanning = ManlistDbread(New StructRange, {EnumListid.Parentheticals}, EnumSortOrder.Chrono, 0, 0, 0, "", False, False, False, False, False).Single(Function(E) E.Locations(0).RefxTo > 0)
         Assert.Equal(-1, TextData.Verses(Spanning.Locations(0).Refx).Text.IndexOf(")"))

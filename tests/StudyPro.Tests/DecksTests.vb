@@ -4,11 +4,16 @@
 ''' through the main window's DecksOpen as the Decks menu item hands them on.
 ''' </summary>
 Public Class DecksTests
+    Implements IDisposable
 
     Public Sub New()
         TestStart.Start()
         PathStudyPro = Path.Combine(Path.GetTempPath(), "StudyProDecks-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(PathStudyPro)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(PathStudyPro, True)
     End Sub
 
     ''' <summary>FrmDecksAdd with its list type, range and options set as the user sets them, then OK.</summary>

@@ -1,4 +1,3 @@
-Imports System.Speech.Synthesis
 Imports System.Text.RegularExpressions
 
 ''' <summary>Lists, chapter analysis, the games' random picks and Quote's speech, on the sample text.</summary>
@@ -13,15 +12,17 @@ Public Class ListsTests
     End Function
 
     <Fact>
-    Public Sub ChapterAnalysisListsAreTheAnalysisListsOfTheOrganization()
-        ' FrmChapterAnalysis counts progress as Listid - 41 of 7, and shows sections first.
-        For Each Org In {EnumOrgcodex.BBT, EnumOrgcodex.BBB, EnumOrgcodex.UPCJR, EnumOrgcodex.UPCSR, EnumOrgcodex.BQF, EnumOrgcodex.FM, EnumOrgcodex.CMA}
-            Dim Listids = ListidsForOrgcodex(Org, False, False, False, True, True, False, False, False)
-            Assert.Equal(EnumListid.Sections, Listids(0))
-            Assert.All(Listids, Sub(L) Assert.InRange(CInt(L), 42, 48))
-        Next
-        ' The Lists screen adds the keyword lists.
-        Assert.Contains(EnumListid.Keywords, ListidsForOrgcodex(EnumOrgcodex.BBT, False, False, True, True, True, False, False, False))
+    Public Sub ChapterAnalysisShowsTheChaptersSectionsFirstThenItsListsWithTheirCounts()
+        Dim Frm As New FrmChapterAnalysis
+        Frm.Show()
+        Frm.LsvExTextx.Items.Cast(Of ListViewItem).First(Function(Lvi) CStr(Lvi.Tag).StartsWith("C~1~")).Checked = True
+        Dim Groups = Frm.LsvExAnalysis.Groups.Cast(Of ListViewGroup).ToList
+        ' The sections come first, each with its verses; then each list the chapter has, with its count.
+        Dim Sections = ListsFindSections(Chapter1)
+        Assert.Equal("Sections (" & Sections.Count & ")", Groups(0).Header)
+        Assert.Equal(Sections.Select(Function(E) E.TextDisplay & " " & ChrW(&H2014) & " " & E.DisplayRefs), Groups(0).Items.Cast(Of ListViewItem).Select(Function(I) I.Text))
+        Assert.Equal("People (" & ChapterAnalysisGet(Chapter1, {EnumListid.ProperPeople}, False).Count & ")", Groups(1).Header)
+        Frm.Close()
     End Sub
 
     <Fact>
@@ -39,7 +40,7 @@ Public Class ListsTests
     End Sub
 
     <Fact>
-    Public Sub SectionsRunInOrderUpToTheNextSection()
+    Public Sub SectionsOfAChapterRunInOrderToItsLastVerse()
         Dim Sections = ListsFindSections(Chapter1)
         Assert.NotEmpty(Sections)
         Dim Last As Integer = 0
@@ -82,33 +83,29 @@ Public Class ListsTests
     End Sub
 
     <Fact>
-    Public Sub QuoteReportsTheVerseWordsInOrderAndHaltStops()
+    Public Sub QuotePlaysTheCheckedVersesWordByWordAndHaltClearsTheVerse()
         Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        Dim Speech As New SpeechSynthesizer
-        SpeechInit(Speech, 100, 10)
-        Dim Positions As New List(Of Integer)
-        Dim HaltAfter As Integer = 0
-        AddHandler Speech.SpeakProgress,
-            Sub(S, E)
-                If SpeechWordSpoken(E.CharacterPosition, True) Then
-                    SyncLock Positions
-                        Positions.Add(E.CharacterPosition)
-                        If Positions.Count = HaltAfter Then SpeechReset(Speech)
-                    End SyncLock
-                End If
-            End Sub
-        Dim Text As String = "Row the boat home"
-        SpeechQuote(Speech, 1, Text)
-        Assert.False(SpeechSpeaking)
-        ' The reference's words are not shown; the verse's four words come in order, at their places in the text.
-        Assert.Equal(4, Positions.Count)
-        Assert.Equal({0, 4, 8, 13}, Positions.Select(Function(P) P - Positions(0)))
+        SettingsGlobal(0, EnumSettingsGlobal.SpeechRate).Int = 10
+        Dim Frm As New FrmQuote
+        Frm.Show()
+        Frm.CboTextx.SelectedIndex = 0
+        Frm.LsvExVerse.Items(0).Checked = True
+        Frm.LsvExVerse.Items(1).Checked = True
+        Dim Shown As String = ""
+        AddHandler Frm.RtxVerse.TextChanged, Sub(S, E) If Frm.RtxVerse.Text <> "" Then Shown = Frm.RtxVerse.Text
+        Frm.ButPlay.PerformClick()
+        ' The verse box ended on the last verse: its reference, then its words as they were spoken.
+        Dim Squeeze = Function(Text As String) Text.Replace("#", "").Replace(" ", "").Replace(vbLf, "")
+        Assert.Equal(Squeeze(TextData.Verses(2).Ref & TextData.Verses(2).Text), Squeeze(Shown))
 
-        Positions.Clear()
-        HaltAfter = 2
-        SpeechQuote(Speech, 1, Text)
-        Assert.False(SpeechSpeaking)
-        Assert.Equal(2, Positions.Count)
+        ' Repeat plays on until Halt, which clears the verse box.
+        Frm.ChkRepeat.Checked = True
+        AddHandler Frm.RtxVerse.TextChanged, Sub(S, E) If Frm.RtxVerse.Text.Length > TextData.Verses(1).Ref.Length + 1 Then Frm.ButHalt.PerformClick()
+        Frm.ButPlay.PerformClick()
+        Assert.Equal("", Frm.RtxVerse.Text)
+        Assert.True(Frm.ButPlay.Enabled)
+        Frm.Close()
+        SettingsGlobal(0, EnumSettingsGlobal.SpeechRate).Int = 0
     End Sub
 
 End Class

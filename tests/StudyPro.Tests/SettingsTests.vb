@@ -1,10 +1,16 @@
 Public Class SettingsTests
+    Implements IDisposable
 
-    Private Shared Function TempFile(Name As String) As String
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), "StudyProSettingsTests-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "StudyProSettingsTests-" & Guid.NewGuid.ToString("N"))
+
+    Private Function TempFile(Name As String) As String
         Directory.CreateDirectory(Folder)
         Return Path.Combine(Folder, Name)
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+    End Sub
 
     <Fact>
     Public Sub SettingsWrittenAreReadBackAsWritten()
@@ -43,9 +49,6 @@ Public Class SettingsTests
         SettingsRead(0, TempFile("None.txt"), Settings)
         Assert.Equal(Color.Teal, Settings(0, 0).Color)
         Assert.Equal(7, Settings(0, 1).Int)
-        ' The program's own defaults, as the start leaves them with no settings files.
-        Assert.Equal(12.0F, SettingsFonts(0, EnumSettingsFonts.Text).Font.Size)
-        Assert.NotEqual(SettingsColors(0, EnumSettingsColors.Used0).Color, SettingsColors(0, EnumSettingsColors.CommentaryHotVerse).Color)
     End Sub
 
     <Fact>

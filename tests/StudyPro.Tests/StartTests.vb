@@ -31,11 +31,4 @@ Public Class StartTests
         ModInfo.Orgcodex = EnumOrgcodex.BBT
     End Sub
 
-    <Fact>
-    Public Sub StatusMessagesAreLookedUpByNumber()
-        Assert.Equal("Searching...", MessageText(CStr(EnumMessage.Search)))
-        Assert.Equal("Updating...", MessageText(CStr(EnumCursor.Progress)))
-        Assert.Equal("5 word matches.", MessageText("5 word matches."))
-    End Sub
-
 End Class

@@ -15,7 +15,9 @@ Public Class TestStart
     End Sub
 
     Private Shared Sub Begin()
-        Environment.SetEnvironmentVariable("STUDYPRO_APPDATA", Path.Combine(Path.GetTempPath(), "StudyProTests-" & Guid.NewGuid.ToString("N")))
+        Dim AppData As String = Path.Combine(Path.GetTempPath(), "StudyProTests-" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("STUDYPRO_APPDATA", AppData)
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() If Directory.Exists(AppData) Then Directory.Delete(AppData, True)
         ProgInfo.Id = EnumProgId.StudyPro
         ProgInfo.Orgcodes = "/BBT/AG/UPCJR/UPCSR/AACS/MACSA/OVBQ/BQF/CMA/FM/NAZ/"
         CommonStart(False, 0, "", "", "")
