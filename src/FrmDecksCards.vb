@@ -46,6 +46,7 @@ Friend Class FrmDecksCards
         '-Saves before closing.
 
         DecksCardsFileInfoWrite(PublicFile, CardsInfo, False)
+        Speech.Dispose()
         MyBase.Dispose()
 
         CardsShowing = False
@@ -187,11 +188,12 @@ Friend Class FrmDecksCards
         If CardsDatas(CardsDatasx).Status = EnumDecksCardsStatus.Pending Or CardsDatas(CardsDatasx).Status = EnumDecksCardsStatus.Missed Then
 
             ' Only open cards change: Pending becomes DoneRight and a card missed earlier ends as
-            ' DoneWrong; an already finished card keeps its status.
-            CardsInfo.DoneRightCount += 1
+            ' DoneWrong (and leaves the missed count); an already finished card keeps its status.
             If CardsDatas(CardsDatasx).Status = EnumDecksCardsStatus.Pending Then
+                CardsInfo.DoneRightCount += 1
                 CardsDatas(CardsDatasx).Status = EnumDecksCardsStatus.DoneRight
             Else
+                CardsInfo.DoneWrongCount += 1 : CardsInfo.MissedCount -= 1
                 CardsDatas(CardsDatasx).Status = EnumDecksCardsStatus.DoneWrong
             End If
 
@@ -643,7 +645,7 @@ Friend Class FrmDecksCards
         Dim FinishMinutes As Single
 
         ts = SessionStopwatch.Elapsed
-        LabTime.Text = ts.Minutes.ToString("###0") & ":" & ts.Seconds.ToString("00")
+        LabTime.Text = (ts.Hours * 60 + ts.Minutes).ToString("###0") & ":" & ts.Seconds.ToString("00")
 
         ' TmrStats ticks each second, so outside forced updates the rate is recomputed when the
         ' seconds end in 0, about every 10 seconds.

@@ -71,7 +71,8 @@ Friend Class FrmFlashcards
                 End If
 
             Case Keys.ShiftKey
-                ButWrong_Click(Nothing, Nothing)      'Handle Wrong
+                ' Like Enter, Shift marks nothing while Wrong is disabled (paused) or hidden (random mode).
+                If ButWrong.Enabled And ButWrong.Visible Then ButWrong_Click(Nothing, Nothing) 'Handle Wrong
 
             Case Keys.Back
                 ' The new selection shows that row through SelectedIndexChanged, which acts only
@@ -320,6 +321,10 @@ Friend Class FrmFlashcards
                     NewEntry()                                        'Show new entry
 
                     SessionStopwatch.Start()
+                    TmrStats.Enabled = True
+                    ButTimerStart.Enabled = True
+                    ButTimerStart.Visible = True
+                    LabBulbCountdown.Visible = False
                     ' Keeps the form open for the review round and skips the Close below.
                     Exit Sub                                            'Keep form open and exit
                 End If
@@ -426,9 +431,6 @@ Friend Class FrmFlashcards
         Dim Color As Color
         Dim ListItem As ListViewItem
 
-        'Start new list of verse refs not to use for the next one
-        LastRefxs = New List(Of Integer)
-
         ' Callers must leave at least one card not Done, or this inner loop never exits. ButRight
         ' checks Done = Max before NextEntry, and ButWrong always leaves the current card not
         ' Done.
@@ -482,6 +484,9 @@ Friend Class FrmFlashcards
             Retries += 1 'Last resort
 
         Loop
+
+        'Start new list of verse refs not to use for the next one
+        LastRefxs = New List(Of Integer)
 
         'Save verse refs for next time
         For Each Location As StructLocation In CardsData(QuizCardDatax).Locations
@@ -610,6 +615,7 @@ Friend Class FrmFlashcards
 
             'ShowEntry 1 Of 3
             'Do not show answer, focus on Show button
+            Showing = False                                'The next Enter reveals this card
             ButRight.Enabled = False
             ButWrong.Enabled = False
             ButShow.Enabled = True
@@ -696,9 +702,9 @@ Friend Class FrmFlashcards
 
         'Update current session time and words per minute statistics
         Elapsed = SessionStopwatch.Elapsed                      'Timespan for printing elapsed time 
-        ' Minutes is the 0 to 59 part of the span, so this label starts over each hour. The pace
-        ' below adds Hours back in.
-        LabTime.Text = Elapsed.Minutes.ToString("###0") & ":" & Elapsed.Seconds.ToString("00")
+        ' Minutes is the 0 to 59 part of the span, so Hours is added back in, here and in the pace
+        ' below.
+        LabTime.Text = ((Elapsed.Hours * 60) + Elapsed.Minutes).ToString("###0") & ":" & Elapsed.Seconds.ToString("00")
         ' TmrStats ticks every second, so between answers the pace is recalculated only when the
         ' seconds end in 0, that is every ten seconds.
         If CalculateFlag Or LabTime.Text.Substring(LabTime.Text.Length - 1) = "0" Then

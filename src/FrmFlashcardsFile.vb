@@ -141,6 +141,8 @@ Public Class FrmFlashCardsFile
                 FilePopLine(FilePopAdd(FileInfo.Name, FileInfoFlashcards.Listid))
             End If
         Next
+        ' Rows added under the sorter were placed while their sort key was empty.
+        LsvExFile.Sort()
         Dim LVI As New ListViewItem
         If PublicFile <> "" And LsvExFile.Items.Count > 0 Then
             ' Subitems are searched too, so the hidden File column can match. If nothing matches,

@@ -104,6 +104,8 @@ Public Class FrmFlashcardsInit
         Dim Listid As EnumListid
         Dim Ret As Boolean
         '
+        If LsvListid.SelectedItems.Count = 0 Then Exit Sub
+        '
         If RadOptionsAlpha0.Checked Then
             alphaOption = 0
         ElseIf RadOptionsAlpha1.Checked Then

@@ -488,6 +488,7 @@ Friend Class FrmGames
                         End If
                         ' The slot is reused at once, so CatchemTargetMax targets stay in play.
                         lab.Dispose() 'Destroy
+                        lab.Font.Dispose()
                         CatchemNew(i) 'Replace
                     End If
                 End If
@@ -510,10 +511,9 @@ Friend Class FrmGames
             Select Case ModSt.TextData.Wordxs(wordx).Keyword
                 Case 1  'Keyword
                     tx = ModCommon.RandomGet(RandomMin, RandomMax)
-                    ' This writes into the shared PublicEntrys. The random entry keeps its
-                    ' location and chapter, but its WordxKey becomes this word, and ResultsPop
-                    ' later lists that word for it.
-                    PublicEntrys(tx).WordxKey = wordx
+                    ' The target is a keyword entry of the range, with its own location and
+                    ' chapter, which ResultsPop later lists for it.
+                    wordx = PublicEntrys(tx).WordxKey
                     .Occurs = CInt(ModSt.TextData.Wordxs(wordx).Keyword)
                     .Refx = CInt(PublicEntrys(tx).Locations(0).Refx)
                     .Wpos = PublicEntrys(tx).Locations(0).Wpos
@@ -562,6 +562,7 @@ Friend Class FrmGames
                 ScoreCountRight += 1
                 ChapterRight(CatchemTarget(tx).Chapterx) += 2 'We must balance for the number of wrongs
                 eventSender.Dispose()
+                eventSender.Font.Dispose()
                 CatchemNew(tx)
             Else
                 ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 17).Str, AudioPlayMode.Background, False) 'Incorrect
@@ -649,10 +650,10 @@ Friend Class FrmGames
         Dim tx As Integer = 0
         Dim cx As Integer
 
-        ' Example: WordsTotal 20 with 17 right answers leaves 3, fewer than the four buttons, so
-        ' the pool restarts. WordsTotal is 0 whenever ChapterStats is False, so in that case this
-        ' runs on every call.
-        If WordsTotal - WordsCountUsed < 4 Then
+        ' The other four shafts may hold words of the rest. Example: WordsTotal 20 with 16 right
+        ' answers leaves 4, fewer than the five shafts, so the pool restarts. WordsTotal is 0
+        ' whenever ChapterStats is False, so in that case this runs on every call.
+        If WordsTotal - WordsCountUsed < CrushShaftMax Then
             'All words are used up; start over again
             WordsCountUsed = 0
             ReDim EntryUsed(PublicEntrys.GetUpperBound(0))
@@ -804,6 +805,7 @@ Friend Class FrmGames
                                 UpdateScore()
                                 EntryUsed(CInt(Val(word.Tag))) = False 'Word is immediately re-added to the list
                                 EntryWrong(CInt(Val(word.Tag))) = True
+                                If ChapterStats Then ChapterWrong(CrushShaftChapterx(Bx)) += 1
                             End If
                             ' Every shaft that tops out gets a new word and starts lowering.
                             CrushNew(Bx)
@@ -886,6 +888,7 @@ Friend Class FrmGames
                 BounceBallCreate(cz, b)
                 BounceBall(cz).Visible = True
             Else
+                BounceBall(cz).Text = ""
                 BounceBall(cz).Visible = False
             End If
         Next
@@ -1048,16 +1051,17 @@ Friend Class FrmGames
         '' MaxWord    Last TextData.Wordxs[] chapter in the range
         ''--------------------------------------------------------------------------------
         Dim x As Integer
-        ' These defaults cover the whole list when no entry matches.
-        MinWord = 0
+        ' -1 marks no entry found yet. These defaults cover the whole list when no entry matches.
+        MinWord = -1
         MaxWord = PublicEntrys.GetUpperBound(0)
-        For x = 1 To PublicEntrys.GetUpperBound(0)
+        For x = 0 To PublicEntrys.GetUpperBound(0)
             ' Entries are expected in Refx order. MinWord is the first entry at or after RefxLow,
             ' and MaxWord is the last at or before RefxHigh. Example: Refx values 3, 5, 8, 12, 15
             ' with range 5 to 12 give MinWord 1 and MaxWord 3.
-            If PublicEntrys(x).Locations(0).Refx >= RefxLow And MinWord = 0 Then MinWord = x
+            If PublicEntrys(x).Locations(0).Refx >= RefxLow And MinWord = -1 Then MinWord = x
             If PublicEntrys(x).Locations(0).Refx <= RefxHigh Then MaxWord = x
         Next
+        If MinWord = -1 Then MinWord = 0
 
     End Sub
 
@@ -1119,7 +1123,7 @@ Friend Class FrmGames
                         Case ModMain.EnumTool.GamesChapterid
                             liItems = LsvResultsMissed.Items.Add(New ListViewItem(New String() {PublicEntrys(x).Text, ""}))
                         Case ModMain.EnumTool.GamesCatchem
-                            ' This uses the WordxKey written by CatchemNew.
+                            ' The entry's keyword, as CatchemNew made its target.
                             liItems = LsvResultsMissed.Items.Add(New ListViewItem(New String() {ModSt.TextData.Wordxs(PublicEntrys(x).WordxKey).Word.Trim, ModSt.TextData.Verses(PublicEntrys(x).Locations(0).Refx).Ref}))
                         Case ModMain.EnumTool.GamesCrush
                             liItems = LsvResultsMissed.Items.Add(New ListViewItem(New String() {PublicEntrys(x).Text, ModSt.TextData.Verses(PublicEntrys(x).Locations(0).Refx).Ref}))

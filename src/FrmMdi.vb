@@ -64,7 +64,7 @@ Friend Class FrmMdi
             Case EnumTool.GamesKeywordtest To EnumTool.GamesBounce
                 Using Dialog As New FrmGamesInit With {.PublicTool = Tool}
                     If Dialog.ShowDialog(Me) = DialogResult.OK Then
-                        ChildShow(GamesPrepare(Tool, Dialog.Range1.dx, CType(Dialog.LsvExCrush.CheckedItems(0).Tag, EnumGamesCrushOption)))
+                        GamesOpen(Tool, Dialog.Range1.dx, CType(Dialog.LsvExCrush.CheckedItems(0).Tag, EnumGamesCrushOption))
                     End If
                 End Using
         End Select
@@ -96,14 +96,25 @@ Friend Class FrmMdi
                                           .PublicCardsInfo = DecksCardsFileInfoRead(File), .PublicCardsDatas = Datas})
     End Sub
 
+    ''' <summary>The game on Range; a range with nothing to play (no verses, or no once-used words) opens nothing and says so.</summary>
+    Public Sub GamesOpen(Tool As EnumTool, Range As StructRange, CrushOption As EnumGamesCrushOption)
+        Dim Games As FrmGames = GamesPrepare(Tool, Range, CrushOption)
+        If Games.PublicEntrys Is Nothing OrElse Games.PublicEntrys.Length = 0 Then
+            Games.Dispose()
+            UpdateMessage(True, "Nothing to play in this range.", True) : Exit Sub
+        End If
+        UpdateMessage(True, EnumMessageAction.ShowReady, False)
+        ChildShow(Games)
+    End Sub
+
     ''' <summary>
     ''' FrmGames for a game on a range: the range's chapters ascending and its verses in verse order, or
-    ''' for Crush's Word Chapter ID the range's once-used keywords.
+    ''' for Catch'em and Crush's Word Chapter ID the range's once-used keywords.
     ''' </summary>
     Public Shared Function GamesPrepare(Tool As EnumTool, Range As StructRange, CrushOption As EnumGamesCrushOption) As FrmGames
         Dim Games As New FrmGames With {.PublicTool = Tool, .PublicGamesOption = CrushOption, .PublicRange = Range}
         Games.PublicChapterxs = RangeChapterxs(Range).OrderBy(Function(Chapterx) Chapterx).ToArray
-        If Tool = EnumTool.GamesCrush AndAlso CrushOption = EnumGamesCrushOption.OnceUsedChapterId Then
+        If Tool = EnumTool.GamesCatchem OrElse (Tool = EnumTool.GamesCrush AndAlso CrushOption = EnumGamesCrushOption.OnceUsedChapterId) Then
             Games.PublicEntrys = DecksCardsItemsPop(Range, EnumListid.Keywords1, KeywordOccursHiliteLimit)
         Else
             Games.PublicEntrys = RangeRefxs(Range).Select(Function(Refx) New StructEntry With {

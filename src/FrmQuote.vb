@@ -92,7 +92,8 @@ Friend Class FrmQuote
         ' Speech is re-initialised on each Play, so current volume and rate settings apply.
         SpeechInit(Speech, ModSettings.SettingsGlobal(0, GlobSet.SpeechVolume).Int, ModSettings.SettingsGlobal(0, GlobSet.SpeechRate).Int)
         Quoting = True
-        ' Repeat is re-read after each pass, so unticking it ends play after the current pass.
+        ' Repeat is re-read after each pass, so unticking it ends play after the current pass. A
+        ' pass with no verse checked ends play too, as it plays nothing.
         Do While Quoting
             For Each Lvi As ListViewItem In LsvExVerse.CheckedItems
                 Lvi.EnsureVisible() : Refx = CInt(Val(Lvi.Tag))
@@ -111,7 +112,7 @@ Friend Class FrmQuote
                 SpeechQuote(Speech, Refx, Text) : System.Windows.Forms.Application.DoEvents()
                 If Not Quoting Then Exit For
             Next
-            If Not ChkRepeat.Checked Then Exit Do
+            If Not ChkRepeat.Checked Or LsvExVerse.CheckedItems.Count = 0 Then Exit Do
         Loop
         Quoting = False : UpdateEnabled(False)
     End Sub

@@ -55,12 +55,13 @@ Public Class FrmSq
     End Sub
 
     Private Sub ButShow_Click(sender As Object, e As EventArgs) Handles ButShow.Click
-        ' Needs a selected row in the grid. The same holds for the other handlers that read
-        ' SelectedRows(0).
-        SqShow(Me.GrdSq.SelectedRows(0).Index, True)
+        ' Acts on the selected row of the grid, and so do the other handlers that read
+        ' SelectedRows(0); with an empty grid they do nothing.
+        If Me.GrdSq.SelectedRows.Count > 0 Then SqShow(Me.GrdSq.SelectedRows(0).Index, True)
     End Sub
 
     Private Sub ButNext_Click(sender As Object, e As EventArgs) Handles ButNext.Click
+        If Me.GrdSq.SelectedRows.Count = 0 Then Exit Sub
         Dim i As Object = Me.GrdSq.SelectedRows(0).Index
         ' After the last row, the selection wraps around to the first.
         Me.GrdSq.ClearSelection()
@@ -75,7 +76,8 @@ Public Class FrmSq
     End Sub
 
     Private Sub TabSq_MouseClick(sender As Object, e As MouseEventArgs) Handles TabSq.MouseClick
-        SqShow(Me.GrdSq.SelectedRows(0).Index, Me.ChkShowAnswer.Checked)
+        ' A range with no questions leaves the grid empty, with no row to show.
+        If Me.GrdSq.SelectedRows.Count > 0 Then SqShow(Me.GrdSq.SelectedRows(0).Index, Me.ChkShowAnswer.Checked)
     End Sub
 
     Private Sub GrdSq_RowEnter(sender As Object, e As DataGridViewCellEventArgs) Handles GrdSq.RowEnter
@@ -87,7 +89,7 @@ Public Class FrmSq
             ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.SqShowAnswerFlag).Bool = Me.ChkShowAnswer.Checked
             ModSettingsFile.SettingsSave(0, ModMain.SettingsLocalFile, ModMain.SettingsLocal)
             Me.ButShow.Enabled = Not Me.ChkShowAnswer.Checked
-            If Me.ChkShowAnswer.Checked Then
+            If Me.ChkShowAnswer.Checked And Me.GrdSq.SelectedRows.Count > 0 Then
                 ' Answers are only redrawn when the box is turned on. Turning it off leaves the
                 ' current answer visible until the next question.
                 SqShow(Me.GrdSq.SelectedRows(0).Index, Me.ChkShowAnswer.Checked)
@@ -132,7 +134,7 @@ Public Class FrmSq
             End If
             ' The list shows only the text after the first "/". The quiz tab removes the slash and
             ' keeps both parts.
-            Dim Quesx As Integer = Sq.Question.IndexOf("/")
+            Dim Quesx As Integer = Question.IndexOf("/")
             If Quesx >= 0 Then
                 Question = Question.Substring(Quesx + 1)
             End If
@@ -189,6 +191,7 @@ Public Class FrmSq
             Dim FontPhrase As Font = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Phrase).Font
             Dim BookmarkFont As Font = New Font(FontPhrase.Name, SqFontsize, FontStyle.Regular)
             Dim Indent As Integer = ModCommon.MeasureWidth(Arrows, BookmarkFont)
+            BookmarkFont.Dispose()
             ' This is the left indent written into the "├Li…┤" tag below. A 12 pt font gives 20,
             ' and 15 pt gives 25.
             Dim Wcolm As Integer = 20 * (SqFontsize / 12)

@@ -103,7 +103,7 @@ Module ModSearch
     '**************************************************************************************
     Dim Entries As New List(Of ModSt.StructEntry)
 
-    For Refx As Integer = 1 To TextData.Verses.GetUpperBound(0)
+    For Each Refx As Integer In ModSt.RangeRefxs(Range)
       ' The leading space on both text and key makes matches start only at word boundaries. "
       ' LOVE" does not match inside "GLOVE".
       Dim Text As String = " " & ModSt.ParseWords(TextData.Verses(Refx).Text.ToUpper, 0, 0, False, False)

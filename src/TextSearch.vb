@@ -629,10 +629,9 @@ Friend Class TextSearch
          Do While SqlDrx.Read()
             bChapterx = CInt(SqlGetValueInt(SqlDrx, "VerseChapterKey"))
             bVersex = CInt(SqlGetValueInt(SqlDrx, "VerseKey"))
-            ' Verses are counted in or out of range by the first reference of their chapter, while
-            ' the display test below uses the verse key, so the totals and the rows shown can
-            ' disagree inside a partly covered chapter.
-            If ModSt.RangeRefxIn(Range, ModSt.TextData.Chapters(bChapterx).RefxLow, False, False) = True Then RangeIn += 1 Else RangeOut += 1
+            ' Verses are counted in or out of range by their own key, as the display test below
+            ' tests them.
+            If ModSt.RangeRefxIn(Range, bVersex, False, False) = True Then RangeIn += 1 Else RangeOut += 1
             ' This reads the saved global setting rather than HoldShowOutOfRange; the two agree
             ' only after ChkShowOutOfRange_CheckedChanged has run.
             If ModSt.RangeRefxIn(Range, bVersex, False, False) = True Or ModSettings.SettingsGlobal(EnumSettingsGlobalTables.Search, EnumSettingsGlobal.ShowOutOfRange).Bool = True Then
@@ -765,7 +764,8 @@ Friend Class TextSearch
 
                bWork.SelectionLength = 0
                bRtxPosition = bWork.SelectionStart
-               While bWork.SelectionStart > 0
+               ' bStart holds a "[" at or before the caret, so the walk stops there, at 0 at the latest.
+               While bWork.SelectionStart >= 0
                   If bWork.SelectedText = "]" Then Me.HoldSearchSelstart -= bWork.SelectionStart + 2
                   bWork.SelectionLength = 1
                   If bWork.SelectedText = "[" Then

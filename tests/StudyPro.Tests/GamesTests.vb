@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The games on chapters 1-4 of the sample text: the init dialog's OK, the main window's hand-on to
-''' FrmGames, a click in the keyword test's verse, and the answer sets Crush builds for each option.
+''' FrmGames, a click in the keyword test's verse, the answer sets Crush builds for each option and its
+''' draws once the range is nearly used, and Catch'em's keyword targets.
 ''' </summary>
 Public Class GamesTests
 
@@ -41,18 +42,32 @@ Public Class GamesTests
             Assert.Equal(Enumerable.Range(Low, TextData.Chapters(4).RefxHigh - Low + 1), Games.PublicEntrys.Select(Function(E) E.Locations(0).Refx))
             Assert.All(Games.PublicEntrys, Sub(E) Assert.Equal(TextData.Verses(E.Locations(0).Refx).Ref, E.Text))
         End Using
-        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCrush, Chapters1To4, EnumGamesCrushOption.OnceUsedChapterId)
-            Dim Refxs = Games.PublicEntrys.Select(Function(E) E.Locations(0).Refx).ToList
-            Assert.True(Refxs.Count > 15)
-            Assert.Equal(Refxs.OrderBy(Function(R) R), Refxs)
-            Assert.All(Games.PublicEntrys, Sub(E)
-                                               Assert.Equal(1, TextData.Wordxs(E.WordxKey).Occurs)
-                                               Assert.InRange(TextData.Verses(E.Locations(0).Refx).ChapterKey, 1, 4)
-                                               ' The word stands at its place in its verse.
-                                               Dim Words = ParseText(TextData.Verses(E.Locations(0).Refx).Text, True, 0, True, "")
-                                               Assert.Equal(E.Text, Words(E.Locations(0).Wpos).Word)
-                                           End Sub)
-        End Using
+        For Each Tool As EnumTool In {EnumTool.GamesCrush, EnumTool.GamesCatchem}
+            Using Games = FrmMdi.GamesPrepare(Tool, Chapters1To4, EnumGamesCrushOption.OnceUsedChapterId)
+                Dim Refxs = Games.PublicEntrys.Select(Function(E) E.Locations(0).Refx).ToList
+                Assert.True(Refxs.Count > 15)
+                Assert.Equal(Refxs.OrderBy(Function(R) R), Refxs)
+                Assert.All(Games.PublicEntrys, Sub(E)
+                                                   Assert.Equal(1, TextData.Wordxs(E.WordxKey).Occurs)
+                                                   Assert.InRange(TextData.Verses(E.Locations(0).Refx).ChapterKey, 1, 4)
+                                                   ' The word stands at its place in its verse.
+                                                   Dim Words = ParseText(TextData.Verses(E.Locations(0).Refx).Text, True, 0, True, "")
+                                                   Assert.Equal(E.Text, Words(E.Locations(0).Wpos).Word)
+                                               End Sub)
+            End Using
+        Next
+        ' Chapter 2 has no memory verse: no game opens, and the status bar says so.
+        Dim Mdi As FrmMdi = StudyPro.My.MyProject.Forms.FrmMdi
+        Mdi.Show()
+        For Each Tool As EnumTool In {EnumTool.GamesBounce, EnumTool.GamesCatchem}
+            Mdi.GamesOpen(Tool, New StructRange With {.Chapters = "2", .FilterSelect = EnumRangeFilterSelect.Memory}, EnumGamesCrushOption.VerseBeginning)
+            Assert.Empty(Mdi.MdiChildren)
+            Assert.Equal("Nothing to play in this range.", Mdi.LabStatusMessage.Text)
+        Next
+        Mdi.GamesOpen(EnumTool.GamesChapterid, Chapters1To4, EnumGamesCrushOption.VerseBeginning)
+        Assert.IsType(Of FrmGames)(Mdi.MdiChildren.Single)
+        Assert.Equal("Ready", Mdi.LabStatusMessage.Text)
+        Mdi.Close()
     End Sub
 
     <Fact>
@@ -90,6 +105,8 @@ Public Class GamesTests
         Dim CrushOption = CType(Optionx, EnumGamesCrushOption)
         Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCrush, Chapters1To4, CrushOption)
             Games.Show()
+            ' Every entry of the range can be drawn, the first one too.
+            Assert.Equal({0, Games.PublicEntrys.GetUpperBound(0)}, {Field(Games, "RandomMin"), Field(Games, "RandomMax")})
             For Round As Integer = 1 To 3
                 For Sx As Integer = 0 To 4
                     Dim Shaft As Integer = Sx
@@ -115,6 +132,53 @@ Public Class GamesTests
                     End If
                 Next
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CrushRefillsAShaftWhenTheOtherShaftsHoldTheLastWordsOfTheRange()
+        TestStart.Start()
+        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCrush, Chapters1To4, EnumGamesCrushOption.VerseChapterId)
+            Games.Show()
+            For Sx As Integer = 0 To 4
+                Run(Games, "CrushNew", Sx)
+            Next
+            ' Shaft 0 answered right and refilled until the words left are the other four shafts'.
+            Dim Answers As Integer = CInt(Field(Games, "WordsTotal")) - 3
+            Assert.False(TestStart.Stuck(
+                Sub()
+                    For Answer As Integer = 1 To Answers
+                        Dim RightButton = Enumerable.Range(0, 4).Select(Function(B) Games.PanCrush.Controls("ButCrush0_" & B)).First(Function(B) CStr(B.Tag) = "-1")
+                        Run(Games, "ButCrush_Click", RightButton, EventArgs.Empty)
+                        Assert.Equal("", Games.PanCrush.Controls("LabCrushWord0").Text)
+                        Run(Games, "CrushNew", 0)
+                    Next
+                End Sub,
+                Sub() Array.Clear(CType(Field(Games, "EntryUsed"), Boolean()), 0, Games.PublicEntrys.Length)))
+            Assert.Equal(Answers.ToString, Games.LabRight.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CatchemKeywordTargetsAreTheRangesEntriesInTheirOwnChapters()
+        TestStart.Start()
+        Using Games = FrmMdi.GamesPrepare(EnumTool.GamesCatchem, Chapters1To4, EnumGamesCrushOption.VerseBeginning)
+            Games.Show()
+            Dim Keys() As Integer = Games.PublicEntrys.Select(Function(E) E.WordxKey).ToArray
+            Dim Keywords As Integer
+            For Draw As Integer = 0 To 199
+                Run(Games, "CatchemNew", Draw Mod 10)
+                Dim Target = CType(Field(Games, "CatchemTarget"), StructGamesCatchem())(Draw Mod 10)
+                If Target.Occurs = 1 Then
+                    Keywords += 1
+                    Dim Entry = Games.PublicEntrys(Target.Entryx)
+                    Assert.Equal(TextData.Wordxs(Entry.WordxKey).Word, Target.Word)
+                    Assert.Equal(TextData.Verses(Entry.Locations(0).Refx).ChapterKey, Target.Chapterx)
+                End If
+            Next
+            Assert.True(Keywords > 0)
+            ' The entries are the caller's and stay as they came.
+            Assert.Equal(Keys, Games.PublicEntrys.Select(Function(E) E.WordxKey))
         End Using
     End Sub
 

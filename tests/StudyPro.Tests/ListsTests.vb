@@ -104,6 +104,14 @@ Public Class ListsTests
         Frm.ButPlay.PerformClick()
         Assert.Equal("", Frm.RtxVerse.Text)
         Assert.True(Frm.ButPlay.Enabled)
+
+        ' With Repeat on and no verse checked, Play has nothing to play and ends.
+        For Each Item As ListViewItem In Frm.LsvExVerse.Items
+            Item.Checked = False
+        Next
+        Dim Quoting = GetType(FrmQuote).GetField("Quoting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Assert.False(TestStart.Stuck(Sub() Frm.ButPlay.PerformClick(), Sub() Quoting.SetValue(Frm, False)))
+        Assert.True(Frm.ButPlay.Enabled)
         Frm.Close()
         SettingsGlobal(0, EnumSettingsGlobal.SpeechRate).Int = 0
     End Sub

@@ -37,6 +37,15 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub WordSearchKeepsToItsRange()
+        Dim Word As String = TextData.Wordxs.Skip(1).OrderByDescending(Function(W) W.Occurs).First.Word
+        Dim Chapter2 As New StructRange With {.Type = EnumRangeType.Chapters, .Chapters = "2"}
+        Dim Entrys As List(Of StructEntry) = ModSearch.SearchWordsEntry(Chapter2, Word)
+        Assert.Equal(RangeRefxs(Chapter2).Where(Function(Refx) VerseWords(Refx).Contains(Word)), Entrys.Select(Function(E) E.Locations(0).Refx).Distinct)
+        Assert.NotEqual(SearchKeyEntry(New StructRange, Word, False, Nothing, False).Count, Entrys.Count)
+    End Sub
+
+    <Fact>
     Public Sub AndKeysGiveTheVersesHoldingEveryKey()
         Dim Words() As String = VerseWords(1)
         Dim Txt As New TextBox With {.Text = Words(0).ToLower & " &  " & Words.Last}
