@@ -33,7 +33,7 @@ Public Class FrmChapterAnalysis
 
     Select Case ModInfo.Orgcodex
       Case ModCommon.EnumOrgcodex.BBT, ModCommon.EnumOrgcodex.BBB
-        xStructRange.FilterSelect = CType(ModSt.SettingsRanges(0, 10).Int, ModSt.EnumRangeFilterSelect)
+        xStructRange.FilterSelect = CType(ModSt.SettingsRanges(0, ModSt.EnumSettingsRanges.FilterSelect).Int, ModSt.EnumRangeFilterSelect)
     End Select
 
     LsvExTextx.Top = LsvExAnalysis.Top
@@ -42,12 +42,12 @@ Public Class FrmChapterAnalysis
       '-----------------------------------------------------------------------------------------------------------------
       'Page count mode, force the selection
       '-----------------------------------------------------------------------------------------------------------------
-      ModSt.TextxPop(LsvExTextx, Nothing, xStructRange, ModSt.SettingsRanges(0, 2).Int, 0, -1, False, False, False, False)
+      ModSt.TextxPop(LsvExTextx, Nothing, xStructRange, ModSt.SettingsRanges(0, ModSt.EnumSettingsRanges.Textx).Int, 0, -1, False, False, False, False)
 
     Else
       ' The last saved chapter index is passed in, so the chapter chosen earlier is selected
       ' again.
-      ModSt.TextxPop(LsvExTextx, Nothing, xStructRange, SettingsLocal(0, 2).Int, 0, -1, False, True, True, False)
+      ModSt.TextxPop(LsvExTextx, Nothing, xStructRange, SettingsLocal(0, EnumSettingsLocal.AnalysisTextX).Int, 0, -1, False, True, True, False)
 
     End If
   End Sub
@@ -71,10 +71,10 @@ Public Class FrmChapterAnalysis
       UpdateCursor(True, Cursors.WaitCursor)
 
       ' Saved straight away so the choice survives even if the analysis is stopped.
-      SettingsLocal(0, 2).Int = LsvExTextx.CheckedItems(0).Index 'Chapter
+      SettingsLocal(0, EnumSettingsLocal.AnalysisTextX).Int = LsvExTextx.CheckedItems(0).Index 'Chapter
       SettingsSave(0, SettingsLocalFile, SettingsLocal)
 
-      UpdateMessage(True, CStr(1), False)
+      UpdateMessage(True, EnumMessageAction.ShowUpdate, False)
 
       ' Redraw stays locked until the release near the end, so every path through here must reach
       ' it.
@@ -175,7 +175,7 @@ Public Class FrmChapterAnalysis
       Dll.LockWindowUpdate(IntPtr.Zero)
 
       UpdateProgress(True, 0, 0S, "")
-      UpdateMessage(True, CStr(0), False)
+      UpdateMessage(True, EnumMessageAction.ShowReady, False)
       UpdateCursor(True, Cursors.Default)
 
     End If

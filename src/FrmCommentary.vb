@@ -27,7 +27,7 @@ Public Class FrmCommentary
 
         ' Fill the ListView to match TVF.
 
-        TextxPop(LsvTextx, Nothing, Nothing, SettingsLocal(0, 5).Int, 0, -1, False, True, True, False)
+        TextxPop(LsvTextx, Nothing, Nothing, SettingsLocal(0, EnumSettingsLocal.CommentaryTextX).Int, 0, -1, False, True, True, False)
 
         ' Force ItemChecked event.
         LsvTextx.Initialized = True
@@ -46,7 +46,7 @@ Public Class FrmCommentary
         Dim tag() As Integer
 
         ' Handle text clicks.
-        If ColorTranslator.ToWin32(RtxCommentary.SelectionColor) <> ColorTranslator.ToWin32(SettingsColors(0, 10).Color) Then Exit Sub
+        If ColorTranslator.ToWin32(RtxCommentary.SelectionColor) <> ColorTranslator.ToWin32(SettingsColors(0, EnumSettingsColors.CommentaryHotVerse).Color) Then Exit Sub
 
         ' Get the current selected character position.
         selstart = RtxXySelstart(RtxCommentary, e.X, e.Y)
@@ -87,7 +87,7 @@ Public Class FrmCommentary
         ' Save the selected Text as last used.
         UpdateCursor(True, Cursors.WaitCursor)
         ' The index is saved at once so the same section can be picked again next time.
-        SettingsLocal(0, 5).Int = LsvTextx.CheckedItems(0).Index
+        SettingsLocal(0, EnumSettingsLocal.CommentaryTextX).Int = LsvTextx.CheckedItems(0).Index
         SettingsSave(0, SettingsLocalFile, SettingsLocal)
 
         ' Load the commentary.
@@ -119,7 +119,7 @@ Public Class FrmCommentary
 
         ' Compose Font Table.
         RtxCommentary.Rtf = stylex & RtfFontTable(False) & RtfColorTable()
-        fontsize = SettingsFonts(0, 1).Font.Size
+        fontsize = SettingsFonts(0, EnumSettingsFonts.Text).Font.Size
         ' Indent scales with the font from 30 at 12pt; 9pt gives 22.5, stored in a Long as 22.
         indent = 30 * (fontsize / 12)
         tabstops(0) = indent
@@ -158,7 +158,7 @@ Public Class FrmCommentary
             commentary.Comment = RtzToRtf(commentary.Comment)
 
             ' Reset RichTextBox.
-            RtxReset(RtxCommentary, SettingsFonts(0, 1).Font, SettingsColors(0, 0).Color)
+            RtxReset(RtxCommentary, SettingsFonts(0, EnumSettingsFonts.Text).Font, SettingsColors(0, EnumSettingsColors.Used0).Color)
 
             ' The first true case wins, so a hot entry is never treated as a heading. Entries that
             ' are not hot and have a non-blank Level with Levelx of zero or less write nothing.
@@ -180,8 +180,8 @@ Public Class FrmCommentary
                         ' paragraph.
                         .SelectionIndent = indent * (commentary.Levelx - 1)
                         .SelectionHangingIndent = indent
-                        .SelectionFont = FontSet(SettingsFonts(0, 1).Font.Name, fontsize * 0.6, False, False, True)
-                        .SelectionColor = SettingsColors(0, 10).Color
+                        .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize * 0.6, False, False, True)
+                        .SelectionColor = SettingsColors(0, EnumSettingsColors.CommentaryHotVerse).Color
                         .SelectedText = RefxFormat(commentary.RefxLow, commentary.RefxHigh, EnumRefStyle.VerseNbr)
                     End With
 
@@ -197,15 +197,15 @@ Public Class FrmCommentary
                     ' blank paragraphs are written.
                     For Each para In paras
                         With RtxCommentary
-                            .SelectionFont = FontSet(SettingsFonts(0, 1).Font.Name, fontsize, False, False, False)
-                            .SelectionColor = SettingsColors(0, 0).Color
+                            .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize, False, False, False)
+                            .SelectionColor = SettingsColors(0, EnumSettingsColors.Used0).Color
                             .SelectedText = vbTab
                             ' Each fragment is wrapped in the header and a closing brace so it
                             ' parses as a complete RTF document.
                             .SelectedRtf = stylex & para & "}"
 
                             ' Whitespace
-                            .SelectionFont = FontSet(SettingsFonts(0, 1).Font.Name, fontsize * 0.5, False, False, False)
+                            .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize * 0.5, False, False, False)
                             ' A line feed in half-size font leaves a half-height gap.
                             .SelectedText = vbLf
                         End With
@@ -225,8 +225,8 @@ Public Class FrmCommentary
                         ' it.
                         .SelectionIndent = indent * commentary.Levelx
                         .SelectionHangingIndent = 0
-                        .SelectionFont = FontSet(SettingsFonts(0, 1).Font.Name, fontsize, False, False, False)
-                        .SelectionColor = SettingsColors(0, 0).Color
+                        .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize, False, False, False)
+                        .SelectionColor = SettingsColors(0, EnumSettingsColors.Used0).Color
                         .SelectedRtf = stylex & commentary.Comment & "}"
                         .SelectedText = vbLf
                     End With
@@ -243,15 +243,15 @@ Public Class FrmCommentary
                             ' A half-height gap goes before a heading only when something was
                             ' written since the last heading.
                             writen = False
-                            .SelectionFont = FontSet(SettingsFonts(0, 1).Font.Name, fontsize * 0.5, False, False, False)
+                            .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize * 0.5, False, False, False)
                             .SelectedText = vbLf
                         End If
 
                         ' Other (Special) Commentarys.
                         .SelectionIndent = indent * (commentary.Levelx - 1)
                         .SelectionHangingIndent = indent
-                        .SelectionFont = FontSet(SettingsFonts(0, 1).Font.Name, fontsize, True, False, False)
-                        .SelectionColor = SettingsColors(0, 0).Color
+                        .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize, True, False, False)
+                        .SelectionColor = SettingsColors(0, EnumSettingsColors.Used0).Color
                         .SelectedText = commentary.Level & vbTab
                         .SelectedRtf = stylex & commentary.Comment & "}"
                         .SelectedText = vbLf

@@ -49,13 +49,13 @@ Friend Class FrmDecks
         ButListBookmarked.Text = "List" & vbLf & "Bookmarked"
 
         'GBX
-        UpdOptionsTimerSeconds.Value = ModMain.SettingsLocal(0, 7).Int
+        UpdOptionsTimerSeconds.Value = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsTimerSeconds).Int
         ' Slots 7 to 11 of row 0 are read here and written back with the same indices in
         ' ButCards_Click. The stored timer value must lie within 3 to 40 or setting Value throws.
-        ChkHideRef.Checked = ModMain.SettingsLocal(0, 8).Bool
-        ChkHideAnswer.Checked = ModMain.SettingsLocal(0, 9).Bool
-        ChkQuoteBee.Checked = ModMain.SettingsLocal(0, 10).Bool
-        ChkShowPrompt.Checked = ModMain.SettingsLocal(0, 11).Bool
+        ChkHideRef.Checked = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsHideRef).Bool
+        ChkHideAnswer.Checked = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsHideAnswer).Bool
+        ChkQuoteBee.Checked = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsQuoteBee).Bool
+        ChkShowPrompt.Checked = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsShowPrompt).Bool
 
         'Populates
         FilePop()
@@ -174,13 +174,13 @@ Friend Class FrmDecks
     Private Sub ButCards_Click(sender As Object, e As EventArgs) Handles ButCards.Click
 
         'Options Speech
-        ModMain.SettingsLocal(0, 7).Int = CInt(UpdOptionsTimerSeconds.Value)
+        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsTimerSeconds).Int = CInt(UpdOptionsTimerSeconds.Value)
         ' Options are saved before the completion check, so they persist even if the user declines
         ' the reset.
-        ModMain.SettingsLocal(0, 8).Bool = ChkHideRef.Checked
-        ModMain.SettingsLocal(0, 9).Bool = ChkHideAnswer.Checked
-        ModMain.SettingsLocal(0, 10).Bool = ChkQuoteBee.Checked
-        ModMain.SettingsLocal(0, 11).Bool = ChkShowPrompt.Checked
+        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsHideRef).Bool = ChkHideRef.Checked
+        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsHideAnswer).Bool = ChkHideAnswer.Checked
+        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsQuoteBee).Bool = ChkQuoteBee.Checked
+        ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.CardsShowPrompt).Bool = ChkShowPrompt.Checked
         ModSettingsFile.SettingsSave(0, ModMain.SettingsLocalFile, ModMain.SettingsLocal)
 
         'Prompt
@@ -261,7 +261,7 @@ Friend Class FrmDecks
         Dim Item As ListViewItem
 
         'Get all files
-        Dim Files() As IO.FileInfo = DirectoryInfo.GetFiles("*~" & ModSt.FileDriver("", False).Trim & ".cardsdb")
+        Dim Files() As IO.FileInfo = DirectoryInfo.GetFiles("*~" & ModSt.FileDriver("", False).Trim & ExtensionCards)
         For Each File As IO.FileInfo In Files
             ' Files that fail the SQLite check are skipped silently.
             If ModSql.SQLiteDbControlCheck(ModSt.FileDriver("", False), "", File.FullName, False, False, False, Nothing, "", "") = True Then

@@ -40,7 +40,7 @@ Public Class FrmDecksAdd
             EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2}
          Case EnumOrgcodex.UPCJR, EnumOrgcodex.UPCSR
             ' The UPC beginner division gets only Verse and Keywords1.
-            Select Case DivisionFromString(SettingsGlobal(0, 0).Str)
+            Select Case DivisionFromString(SettingsGlobal(0, EnumSettingsGlobal.Division).Str)
                Case EnumDivision.UPCJR_Beginner
                   EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1}
                Case Else
@@ -156,7 +156,7 @@ Public Class FrmDecksAdd
             End If
             ' The file name is range~type[ - letters]~driver.cardsdb, so each letter choice gets
             ' its own file.
-            CardFilename = Keyword & "~" & ListidTitle(Listid, True) & Letter1 & "~" & FileDriver("", False).Trim & ".cardsdb"
+            CardFilename = Keyword & "~" & ListidTitle(Listid, True) & Letter1 & "~" & FileDriver("", False).Trim & ExtensionCards
             Success = FlashcardsCreate(CardFilename, Info, Letter0, True)
          Case 1
             ' This runs from Z down to A while progress counts up: ii = 26 gives "Z" and step 1 of
@@ -165,7 +165,7 @@ Public Class FrmDecksAdd
                UpdateProgress(True, 26 - ii + 1, 26, "")
                Letter0 = Chr(64 + ii)
                Letter1 = " - " & Letter0
-               CardFilename = Keyword & "~" & ListidTitle(Listid, True) & Letter1 & "~" & FileDriver("", False).Trim & ".cardsdb"
+               CardFilename = Keyword & "~" & ListidTitle(Listid, True) & Letter1 & "~" & FileDriver("", False).Trim & ExtensionCards
                FlashcardsCreate(CardFilename, Info, Chr(64 + ii), False)
             Next
             UpdateProgress(True, 0, 0, "")

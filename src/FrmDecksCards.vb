@@ -60,7 +60,7 @@ Friend Class FrmDecksCards
 
         FrmInit(Me, My.Resources.Tool_Decks_64, "Flashcards")
         Speech = New SpeechSynthesizer
-        SpeechInit(Speech, SettingsGlobal(0, 23).Int, SettingsGlobal(0, 24).Int)
+        SpeechInit(Speech, SettingsGlobal(0, EnumSettingsGlobal.SpeechVolume).Int, SettingsGlobal(0, EnumSettingsGlobal.SpeechRate).Int)
 
         '******************************
         '*** Buttons
@@ -97,7 +97,7 @@ Friend Class FrmDecksCards
 
         TmrBulb.Stop()
         UpdateBulb(False)
-        If SettingsLocal(0, 10).Bool = True Then        'Long time quiz?
+        If SettingsLocal(0, EnumSettingsLocal.CardsQuoteBee).Bool = True Then        'Long time quiz?
 
             QuizFontx = 0
             ' Long-time mode grades only by Right or the bulb, so Right takes the Show button's
@@ -115,7 +115,7 @@ Friend Class FrmDecksCards
             QuizFontx = 1
             ' The +1 keeps the interval above zero, which Timer requires; a setting of 4 gives
             ' 5000 ms.
-            TmrBulb.Interval = (SettingsLocal(0, 7).Int + 1) * 1000
+            TmrBulb.Interval = (SettingsLocal(0, EnumSettingsLocal.CardsTimerSeconds).Int + 1) * 1000
 
         End If
 
@@ -162,7 +162,7 @@ Friend Class FrmDecksCards
                 '---Turn the bulb off.
 
                 'Play the sound if it's turned on.
-                If SettingsGlobal(0, 12).Bool = True Then SoundPlay(SettingsGlobal(0, 18).Str, Microsoft.VisualBasic.AudioPlayMode.Background, False)
+                If SettingsGlobal(0, EnumSettingsGlobal.Sounds).Bool = True Then SoundPlay(SettingsGlobal(0, EnumSettingsGlobal.SoundNeutral).Str, Microsoft.VisualBasic.AudioPlayMode.Background, False)
 
                 'Turn the bulb off.
                 UpdateBulb(False)
@@ -268,7 +268,7 @@ Friend Class FrmDecksCards
     Private Sub PicBulb_Click(sender As Object, e As EventArgs) Handles PicBulb.Click
         '-Correct answer.
 
-        If SettingsLocal(0, 10).Bool = True Then ButRight_Click(Nothing, Nothing)
+        If SettingsLocal(0, EnumSettingsLocal.CardsQuoteBee).Bool = True Then ButRight_Click(Nothing, Nothing)
 
     End Sub
 
@@ -328,13 +328,13 @@ Friend Class FrmDecksCards
     Private Function QuizFontsize() As Integer
         '-Returns the size of the font to use whem showing a card.
 
-        If SettingsLocal(0, 10).Bool = True Then
+        If SettingsLocal(0, EnumSettingsLocal.CardsQuoteBee).Bool = True Then
 
             Return 25
 
         Else
 
-            Return SettingsFonts(0, 1).Font.Size
+            Return SettingsFonts(0, EnumSettingsFonts.Text).Font.Size
 
         End If
 
@@ -483,7 +483,7 @@ Friend Class FrmDecksCards
 
             ' When prompts are spoken (global 22) and local 8 is on, the prompt starts hidden
             ' until ButShow reveals it.
-            If SettingsGlobal(0, 22).Bool = True And SettingsLocal(0, 8).Bool = True Then
+            If SettingsGlobal(0, EnumSettingsGlobal.Speech).Bool = True And SettingsLocal(0, EnumSettingsLocal.CardsHideRef).Bool = True Then
                 .Visible = False
             Else
                 .Visible = True
@@ -501,7 +501,7 @@ Friend Class FrmDecksCards
             Word = String.Empty
             ' For verse decks with local 11 on, a memory verse gets its prompt appended after a
             ' comma.
-            If CardsInfo.Listid = EnumListid.Verse And SettingsLocal(0, 11).Bool = True And TextData.Verses(CardsDatas(CardsDatasx).Locations(0).Refx)._Memory = EnumRangeFilter.Memory Then
+            If CardsInfo.Listid = EnumListid.Verse And SettingsLocal(0, EnumSettingsLocal.CardsShowPrompt).Bool = True And TextData.Verses(CardsDatas(CardsDatasx).Locations(0).Refx)._Memory = EnumRangeFilter.Memory Then
                 Word = MemoryGet(CardsDatas(CardsDatasx).Locations(0).Refx).Prompt
                 If Word <> "" Then .Text &= ", " & Word
             End If
@@ -509,7 +509,7 @@ Friend Class FrmDecksCards
             ' Long-time mode with local 11 uses 30, or 20 when the appended prompt has more than 7
             ' words.
             Fontsize = 40
-            If SettingsLocal(0, 10).Bool = True And SettingsLocal(0, 11).Bool = True Then
+            If SettingsLocal(0, EnumSettingsLocal.CardsQuoteBee).Bool = True And SettingsLocal(0, EnumSettingsLocal.CardsShowPrompt).Bool = True Then
                 Fontsize = 30
                 WordCount = StringWordCount(Word)
                 If WordCount > 7 Then Fontsize = 20
@@ -525,7 +525,7 @@ Friend Class FrmDecksCards
         '*** Speak the answer
         '******************************
 
-        If SettingsGlobal(0, 22).Bool = True Then
+        If SettingsGlobal(0, EnumSettingsGlobal.Speech).Bool = True Then
             Select Case CardsInfo.Listid
                 Case EnumListid.Keywords1, EnumListid.Keywords2, EnumListid.Keywords3, EnumListid.Keywords, EnumListid.WordPhrase2, EnumListid.WordPhrase3, EnumListid.Phrases
                     SpeechSayWord(Speech, CardsDatas(CardsDatasx).Locations(0).Refx, CardsDatas(CardsDatasx).Locations(0).Wpos, 0, CardsDatas(CardsDatasx).Text, True)
@@ -541,7 +541,7 @@ Friend Class FrmDecksCards
         QuizShowing = False
         ' With local 9 on outside long-time mode, Right and Wrong stay disabled until Show reveals
         ' the answer.
-        If SettingsLocal(0, 9).Bool = True And SettingsLocal(0, 10).Bool = False Then
+        If SettingsLocal(0, EnumSettingsLocal.CardsHideAnswer).Bool = True And SettingsLocal(0, EnumSettingsLocal.CardsQuoteBee).Bool = False Then
             ButRight.Enabled = False
             ButWrong.Enabled = False
             ButShow.Enabled = True
@@ -560,7 +560,7 @@ Friend Class FrmDecksCards
         '*** Start the bulb timer
         '******************************
 
-        UpdateBulb(Not SettingsLocal(0, 10).Bool)
+        UpdateBulb(Not SettingsLocal(0, EnumSettingsLocal.CardsQuoteBee).Bool)
 
     End Sub
 

@@ -99,7 +99,7 @@ Partial Class FrmDecksList
         If LsvExItems.SelectedItems.Count <> 1 Then Exit Sub
 
         Dim Index As Integer = Val(LsvExItems.SelectedItems(0).Tag)
-        DecksCardsShow(Nothing, PictureBoxHiliteText, 1, SettingsFonts(0, 1).Font.Size, EnumDecksCardsMode.List, EnumListid.None, PublicCardsDatas(Index), False)
+        DecksCardsShow(Nothing, PictureBoxHiliteText, 1, SettingsFonts(0, EnumSettingsFonts.Text).Font.Size, EnumDecksCardsMode.List, EnumListid.None, PublicCardsDatas(Index), False)
     End Sub
 
     Private Sub PictureBoxHiliteText_ShowText(StartPosition As FormStartPosition, Location As Point, Refx As Integer) Handles PictureBoxHiliteText.ShowText

@@ -75,7 +75,7 @@ Friend Class FrmGames
         LabChapterRange.Text = crange
         ' GamesTimerMinutes holds seconds, not minutes. A setting of 3 gives 180, and both ProGame
         ' and the clock in TimerGame_Tick count in seconds.
-        GamesTimerMinutes = ModMain.SettingsLocal(0, 12).Int * 60   'Get the minutes start/end in seconds
+        GamesTimerMinutes = ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.GamesTimerMinutes).Int * 60   'Get the minutes start/end in seconds
         ' Development mode shortens every game to 30 seconds.
         If ModCommon.DevelopmentMode Then GamesTimerMinutes = 30
         ProGame.Maximum = GamesTimerMinutes
@@ -129,7 +129,7 @@ Friend Class FrmGames
                 TmrStart.Interval = 1000
                 ' Speed settings 0 to 4 map to 600, 400, 200, 100 and 50 ms per move. Any other
                 ' value leaves Interval unchanged.
-                Select Case ModMain.SettingsLocal(0, 13).Int
+                Select Case ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.GamesSpeed).Int
                     Case 0
                         TmrMove.Interval = 600
                     Case 1
@@ -145,7 +145,7 @@ Friend Class FrmGames
                 PanGame = PanCrush
                 'Set speed intervals 
                 TmrStart.Interval = 250
-                Select Case ModMain.SettingsLocal(0, 13).Int
+                Select Case ModMain.SettingsLocal(0, ModMain.EnumSettingsLocal.GamesSpeed).Int
                     Case 0
                         TmrMove.Interval = 600
                     Case 1
@@ -166,7 +166,7 @@ Friend Class FrmGames
                 Dim fmCrush As New System.Drawing.Font("Arial", 14, FontStyle.Bold)
                 ' Ten labels match BounceBalls. BounceMove and BounceEntryInitParse also assume
                 ' indexes 0 to 9.
-                For i As Integer = 0 To 9
+                For i As Integer = 0 To BounceBalls - 1
                     Dim lab As New System.Windows.Forms.Label
                     With lab
                         'Reset to zero and off
@@ -343,13 +343,13 @@ Friend Class FrmGames
                 ' verse will not advance.
                 If ModSt.TextData.Wordxs(parse(1).WordxKey).Keyword > 0 And ModSt.TextData.Wordxs(parse(1).WordxKey).Keyword <= ModSt.KeywordOccursHiliteLimit Then
                     .Style = ModRtz.EnumHiliteStyle.KeywordsRoundInverse 'White words with Black circles
-                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 16).Str, AudioPlayMode.Background, False) 'Correct
+                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundRight).Str, AudioPlayMode.Background, False) 'Correct
                     ScoreCountRight += 1
                     KeywordtestCount += 1
                     LabKeywordTestIdentify.Text = (KeywordtestTotal - KeywordtestCount).ToString
                 Else
                     .Style = ModRtz.EnumHiliteStyle.ShadeGrayWithBlackSquare 'Gray square (no words)
-                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 17).Str, AudioPlayMode.Background, False) 'Incorrect
+                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundWrong).Str, AudioPlayMode.Background, False) 'Incorrect
                     ScoreCountWrong += 1
                 End If
             End With
@@ -358,7 +358,7 @@ Friend Class FrmGames
             ' An empty htag array is passed so the htags from KeywordtestProcess, with their
             ' cleared Text, stay in use for hit tests.
             Dim blank(-1) As ModSt.StructHtag
-            h = ModSt.HiliteVerse(KeywordtestHiliteMode, KeywordtestHilite, True, blank, 1, ModSettings.SettingsFonts(0, 1).Font.Size, False)
+            h = ModSt.HiliteVerse(KeywordtestHiliteMode, KeywordtestHilite, True, blank, 1, ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size, False)
             ModSt.HilitePic(PanKeywordTestText, PicKeywordtestText, h, "", False)
 
             'Highlight all keywrds and invert-hilite new keyword
@@ -367,7 +367,7 @@ Friend Class FrmGames
             ' neutral branch.
             KeywordtestHtag(indexes(0)).Text = String.Empty 'Keyword can only be used once
         Else
-            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 18).Str, AudioPlayMode.Background, False) '(Holes between verses)
+            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundNeutral).Str, AudioPlayMode.Background, False) '(Holes between verses)
         End If
 
         ' Only a correct click changes KeywordtestCount, so a miss cannot move on to the next
@@ -396,7 +396,7 @@ Friend Class FrmGames
         'Print out the current verse
         Dim mode As New ModSt.StructHiliteMode
         mode.Refxs = ModSt.RefxsInit(ChapteridRefx, 0)
-        Dim h As String = ModSt.HiliteVerse(mode, Nothing, False, Nothing, 1, ModSettings.SettingsFonts(0, 1).Font.Size, False)
+        Dim h As String = ModSt.HiliteVerse(mode, Nothing, False, Nothing, 1, ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size, False)
         ModSt.HilitePic(PictureBoxHiliteChapterid.PanText, PictureBoxHiliteChapterid.PicText, h, "", False)
         LstChapterid.Visible = True
     End Sub
@@ -427,7 +427,7 @@ Friend Class FrmGames
                     LstChapterid.Visible = False
                     'Only count when the last item in the list has been selected
                     If AllFilled Then ChapterRight(chapterx) += 1
-                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 16).Str, AudioPlayMode.Background, False) 'Correct
+                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundRight).Str, AudioPlayMode.Background, False) 'Correct
                     ' The full reference is shown and refreshed before the pause, so the user sees
                     ' it before the next verse replaces it.
                     LabChapteridVerse.Text = ModSt.RefxFormat(ChapteridRefx, 0, ModSt.EnumRefStyle.Full) 'Give the user a moment to see the verse
@@ -442,7 +442,7 @@ Friend Class FrmGames
                         ChapterWrong(chapterx) += 1
                         EntryWrong(CurrentIx) = True
                     End If
-                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 17).Str, AudioPlayMode.Background, False) 'Incorrect
+                    ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundWrong).Str, AudioPlayMode.Background, False) 'Incorrect
                     ' Blanking the item blocks another pick of it and makes AllFilled False for
                     ' the rest of this verse.
                     LstChapterid.Items(LstChapterid.SelectedIndex) = String.Empty 'Don't allow another attempt
@@ -450,7 +450,7 @@ Friend Class FrmGames
                 End If
                 UpdateScore()
             Else    'No match, try again
-                ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 18).Str, AudioPlayMode.Background, False) '(Holes between verses)
+                ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundNeutral).Str, AudioPlayMode.Background, False) '(Holes between verses)
             End If
         End If
     End Sub
@@ -558,20 +558,20 @@ Friend Class FrmGames
         If CType(eventSender.forecolor, Color) = Color.Black Then
             If CatchemTarget(tx).Occurs = 1 Then
                 'Correct
-                ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 16).Str, AudioPlayMode.Background, False) 'Correct
+                ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundRight).Str, AudioPlayMode.Background, False) 'Correct
                 ScoreCountRight += 1
                 ChapterRight(CatchemTarget(tx).Chapterx) += 2 'We must balance for the number of wrongs
                 eventSender.Dispose()
                 eventSender.Font.Dispose()
                 CatchemNew(tx)
             Else
-                ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 17).Str, AudioPlayMode.Background, False) 'Incorrect
+                ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundWrong).Str, AudioPlayMode.Background, False) 'Incorrect
                 eventSender.forecolor = Color.Red
                 ScoreCountWrong += 1
             End If
             UpdateScore()
         Else
-            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 18).Str, AudioPlayMode.Background, False) '(Holes between verses)
+            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundNeutral).Str, AudioPlayMode.Background, False) '(Holes between verses)
         End If
     End Sub
 
@@ -602,7 +602,7 @@ Friend Class FrmGames
         head = CType(PanCrush.Controls("LabCrushHead" & Sx.ToString), Label) 'Head
         word = CType(PanCrush.Controls("LabCrushWord" & Sx.ToString), Label) 'Word
         If eventSender.Tag = "-1" Then
-            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 16).Str, AudioPlayMode.Background, False) 'Correct
+            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundRight).Str, AudioPlayMode.Background, False) 'Correct
             ScoreCountRight += 1
             WordsCountUsed += 1
             If ChapterStats Then ChapterRight(cx) += 1
@@ -621,7 +621,7 @@ Friend Class FrmGames
                 but(b).Enabled = False
             Next b
         Else
-            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 17).Str, AudioPlayMode.Background, False) 'Incorrect
+            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundWrong).Str, AudioPlayMode.Background, False) 'Incorrect
             ScoreCountWrong += 1
             EntryWrong(CInt(Val(word.Tag))) = True
             If ChapterStats Then ChapterWrong(cx) += 1
@@ -875,11 +875,11 @@ Friend Class FrmGames
         ReDim BounceParseUsed(BounceParse.GetUpperBound(0))
 
         'Determine how many balls to show
-        balls = 10
+        balls = BounceBalls
         ' With fewer than 10 words there is one ball per word: 7 words give Length 8 and 7 balls.
         If BounceParse.Length - 1 < balls Then balls = BounceParse.GetUpperBound(0)
 
-        For cz As Integer = 0 To 9
+        For cz As Integer = 0 To BounceBalls - 1
             If cz <= balls - 1 Then
                 Dim b As Integer = -1 'Default for random
                 ' The first four balls carry words 1 to 4, so the next word to click is on screen
@@ -950,7 +950,7 @@ Friend Class FrmGames
         If lab.Text = BounceParse(BounceParsex + 1).Word Then
             'Correct; move ahead
             BounceBall(Index).Visible = False
-            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 16).Str, AudioPlayMode.Background, False) 'Correct
+            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundRight).Str, AudioPlayMode.Background, False) 'Correct
             ScoreCountRight += 1
             BounceParsex += 1
             ' BounceParsex equals the upper bound once the last word is solved, for example 7 for
@@ -971,7 +971,7 @@ Friend Class FrmGames
                 BounceBallCreate(Index, 0)
             End If
         Else
-            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, 17).Str, AudioPlayMode.Background, False) 'Incorrect
+            ModSettings.SoundPlay(ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.SoundWrong).Str, AudioPlayMode.Background, False) 'Incorrect
             ScoreCountWrong += 1
         End If
         UpdateScore()
@@ -1002,7 +1002,7 @@ Friend Class FrmGames
         ''--------------------------------------------------------------------------------
         '' Called from TmrMove \ Tick to move Labels
         ''--------------------------------------------------------------------------------
-        For cz As Integer = 0 To 9
+        For cz As Integer = 0 To BounceBalls - 1
             ' Visible is forced True each tick, so a ball stays hidden only while its Text is
             ' empty.
             If BounceBall(cz).Text <> "" Then
@@ -1231,7 +1231,7 @@ Friend Class FrmGames
             .HtagWordsFlag = True
         End With
         Dim pic As String
-        pic = ModSt.HiliteVerse(KeywordtestHiliteMode, Nothing, True, KeywordtestHtag, 1, ModSettings.SettingsFonts(0, 1).Font.Size, False)
+        pic = ModSt.HiliteVerse(KeywordtestHiliteMode, Nothing, True, KeywordtestHtag, 1, ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size, False)
         ' The returned htags are the click targets. The click handler blanks their Text as
         ' keywords are scored.
         KeywordtestHtag = ModSt.HilitePic(PanKeywordTestText, PicKeywordtestText, pic, "", False)

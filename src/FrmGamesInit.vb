@@ -56,7 +56,7 @@ Friend Class FrmGamesInit
 
         ' The saved speed is a zero-based item index, so it must be 0 to 4 for the five levels
         ' added above, or Items throws.
-        LsvExSpeed.Items(SettingsLocal(0, 13).Int).Checked = True
+        LsvExSpeed.Items(SettingsLocal(0, EnumSettingsLocal.GamesSpeed).Int).Checked = True
 
         GbxSpeed.Visible = PublicTool = EnumTool.GamesCatchem Or PublicTool = EnumTool.GamesCrush
 
@@ -93,14 +93,14 @@ Friend Class FrmGamesInit
 
         ' The saved value must lie within the control's 1 to 10 minute range, or setting Value
         ' throws.
-        UpdTimerMinutes.Value = SettingsLocal(0, 12).Int
+        UpdTimerMinutes.Value = SettingsLocal(0, EnumSettingsLocal.GamesTimerMinutes).Int
     End Sub
 
     Private Sub ButExOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButExOk.Click
-        SettingsLocal(0, 12).Int = UpdTimerMinutes.Value
+        SettingsLocal(0, EnumSettingsLocal.GamesTimerMinutes).Int = UpdTimerMinutes.Value
         ' Stores the zero-based index, so "Level 3" saves 2, which the Load handler uses again as
         ' the index.
-        SettingsLocal(0, 13).Int = LsvExSpeed.CheckedItems(0).Index
+        SettingsLocal(0, EnumSettingsLocal.GamesSpeed).Int = LsvExSpeed.CheckedItems(0).Index
 
         Call SettingsSave(0, SettingsLocalFile, SettingsLocal)
     End Sub

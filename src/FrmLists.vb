@@ -52,7 +52,7 @@ Public Class FrmLists
             DeckData.WordxKey = Entrys(Oldx).WordxKey
             DeckData.Occurs = Entrys(Oldx).Occurs
             DecksCardsShow(Nothing, Me.PictureBoxHiliteText, 1,
-             SettingsFonts(0, 1).Font.Size, ModMain.EnumDecksCardsMode.List, ListidCurrent, DeckData, False)
+             SettingsFonts(0, EnumSettingsFonts.Text).Font.Size, ModMain.EnumDecksCardsMode.List, ListidCurrent, DeckData, False)
         End If
     End Sub
 

@@ -5,17 +5,17 @@ Friend Class FrmScripture
 
   ''' <summary>
   ''' Saving the checked item lets the next load reopen it, because Load reads the same settings
-  ''' (SettingsRanges(0, 2) in breakdown mode, SettingsGlobal(0, 9) otherwise).
+  ''' (SettingsRanges(0, EnumSettingsRanges.Textx) in breakdown mode, SettingsGlobal(0, EnumSettingsGlobal.ScriptureTextx) otherwise).
   ''' </summary>
   Private Sub FrmScripture_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     If LsvExTextx.CheckedItems.Count = 1 Then
       If ForceBreakdownMode Then
-        SettingsRanges(0, 2).Int = CInt(Val(LsvExTextx.CheckedItems(0).Tag))
+        SettingsRanges(0, EnumSettingsRanges.Textx).Int = CInt(Val(LsvExTextx.CheckedItems(0).Tag))
       Else
         ' Tag fields are split on "~". Field 0 is "C" or "S", field 1 is its number, and field 2
         ' is what gets stored. For example, "C~5~12" stores 12.
         Dim Tag() As String = LsvExTextx.CheckedItems(0).Tag.split("~")
-        SettingsGlobal(0, 9).Int = CInt(Val(Tag(2)))
+        SettingsGlobal(0, EnumSettingsGlobal.ScriptureTextx).Int = CInt(Val(Tag(2)))
       End If
       SettingsSave(0, SettingsGlobalFile, SettingsGlobal)
     End If
@@ -32,10 +32,10 @@ Friend Class FrmScripture
     LsvExTextx.Height = ClientSize.Height
     Select Case True
       Case ForceBreakdownMode
-        TextxPop(LsvExTextx, Nothing, Nothing, 0, 0, SettingsRanges(0, 2).Int, False, False, False, False)
+        TextxPop(LsvExTextx, Nothing, Nothing, 0, 0, SettingsRanges(0, EnumSettingsRanges.Textx).Int, False, False, False, False)
         LsvExTextx.Initialized = True
       Case Else
-        TextxPop(LsvExTextx, Nothing, Nothing, 0, SettingsGlobal(0, 9).Int, -1, False, True, True, False)
+        TextxPop(LsvExTextx, Nothing, Nothing, 0, SettingsGlobal(0, EnumSettingsGlobal.ScriptureTextx).Int, -1, False, True, True, False)
         LsvExTextx.Initialized = True
     End Select
     ' In demo mode, everything from the heading of chapter DemoChapterMax + 1 to the end is
@@ -70,7 +70,7 @@ Friend Class FrmScripture
       ' message is cleared.
       TtpHtag.Active = False
       TtpHtag.Dispose()
-      UpdateMessage(True, 0, False)
+      UpdateMessage(True, EnumMessageAction.ShowReady, False)
     End If
   End Sub
 

@@ -43,14 +43,14 @@ Friend Class FrmText
     ''' <summary>The reference in bold on the first line, the verse below it, both in the text font.</summary>
     Private Sub VerseShow()
         If Refx < 1 OrElse Refx > TextData.Verses.GetUpperBound(0) Then Exit Sub
-        Dim TextFont As Font = SettingsFonts(0, 1).Font
+        Dim TextFont As Font = SettingsFonts(0, EnumSettingsFonts.Text).Font
         With RtxText
             .Clear()
             .SelectionFont = New Font(TextFont, FontStyle.Bold)
-            .SelectionColor = SettingsColors(0, 5).Color
+            .SelectionColor = SettingsColors(0, EnumSettingsColors.TextVerse).Color
             .SelectedText = TextData.Verses(Refx).Ref & vbLf
             .SelectionFont = TextFont
-            .SelectionColor = SettingsColors(0, 0).Color
+            .SelectionColor = SettingsColors(0, EnumSettingsColors.Used0).Color
             .SelectedText = TextData.Verses(Refx).Text.Replace("#", "")
             .SelectionStart = 0
         End With

@@ -29,7 +29,7 @@ Public Class FrmUser
 
     Private Sub ButOk_Click(sender As Object, e As EventArgs) Handles ButOk.Click
         SettingsUser(0, 0).Str = CStr(CboOrg.SelectedItem)
-        ModSettings.SettingsGlobal(0, 0).Str = TxtDivision.Text.Trim
+        ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.Division).Str = TxtDivision.Text.Trim
         DialogResult = DialogResult.OK
     End Sub
 End Class

@@ -17,7 +17,7 @@ Module ModMain
 #Region "SECTION FUNCTIONS SETTINGS LOCAL ============================================================================="
     Public Enum EnumSettingsLocal
         VersionCheckFlag
-        ScriptreTextX
+        ScriptureTextX
         AnalysisTextX
         SqTextX
         SqShowAnswerFlag
@@ -42,7 +42,7 @@ Module ModMain
 
     ''' <summary>
     ''' Sets the type and default of each local setting in row 0 and fixes the path of the settings
-    ''' file. ScriptreTextX gets no default here.
+    ''' file. ScriptureTextX gets no default here.
     ''' </summary>
     Public Sub SettingsLocalInit()
         'PURPOSE: Initialize user settingss structure MOST DEFAULT VALUES ZEROED
@@ -189,8 +189,8 @@ Module ModMain
         ModCardsHiliteMode.RefUnderline = True
         ModCardsHiliteMode.RefSkipLine = True
         ModCardsHiliteMode.ColorFlag = True
-        ModCardsHiliteMode.PeoplePlacesFlag = ModSettings.SettingsGlobal(0, 2).Bool  ' global settings
-        ModCardsHiliteMode.HtagListsFlag = ModSettings.SettingsGlobal(0, 3).Bool  ' global settings
+        ModCardsHiliteMode.PeoplePlacesFlag = ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.PeoplePlaces).Bool  ' global settings
+        ModCardsHiliteMode.HtagListsFlag = ModSettings.SettingsGlobal(0, ModSettings.EnumSettingsGlobal.HtagLists).Bool  ' global settings
         ModCardsHiliteMode.HtagVersesFlag = True
 
         Dim Hilites() As ModSt.StructHilite = Nothing

@@ -249,7 +249,7 @@ Partial Module ModSt
 
         Public Sub New(Width As Integer)
             Me.Width = Width
-            St.Fontx = 1 : St.Size = ModSettings.SettingsFonts(0, 1).Font.Size : St.Fore = Color.Black : St.Back = Color.Empty
+            St.Fontx = 1 : St.Size = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size : St.Fore = Color.Black : St.Back = Color.Empty
             Fmt = CType(StringFormat.GenericTypographic.Clone, StringFormat)
             Fmt.FormatFlags = Fmt.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
             G = Graphics.FromImage(Measure)
@@ -293,7 +293,7 @@ Partial Module ModSt
             Flush()
             Select Case Name
                 Case "f" : St.Fontx = N
-                Case "fs" : St.Size = If(N > 0, N / 2.0F, ModSettings.SettingsFonts(0, 1).Font.Size)
+                Case "fs" : St.Size = If(N > 0, N / 2.0F, ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size)
                 Case "b" : St.Bold = Not Numbered Or N <> 0
                 Case "i" : St.Italic = Not Numbered Or N <> 0
                 Case "ul" : St.Underline = Not Numbered Or N <> 0

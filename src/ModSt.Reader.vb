@@ -208,7 +208,7 @@ Partial Module ModSt
         Dim Map As New StudyTextMap
         ReDim Map.RefxPosi(TextData.Verses.GetUpperBound(0))
         ReDim Map.ChapterPosi(TextData.Chapters.GetUpperBound(0))
-        Dim Fontsize As Single = SettingsFonts(0, 1).Font.Size
+        Dim Fontsize As Single = SettingsFonts(0, EnumSettingsFonts.Text).Font.Size
         Dim CodesHeading As String = RtzToRtf(RtzFontx(ModSettings.EnumSettingsFonts.Text, Fontsize * 1.25, -1, 0, 0) & RtzColorx(ModSettings.EnumSettingsColors.Used0, True))
         Dim CodesVnbr As String = RtzToRtf(RtzFontx(ModSettings.EnumSettingsFonts.Text, Fontsize * 0.75, -1, 0, 0) & RtzColorx(ModSettings.EnumSettingsColors.TextVerse, True))
         Dim CodesText As String = RtzToRtf(RtzFontx(ModSettings.EnumSettingsFonts.Text, Fontsize, 0, 0, 0) & RtzColorx(ModSettings.EnumSettingsColors.Used0, True))

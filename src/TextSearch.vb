@@ -432,7 +432,7 @@ Friend Class TextSearch
             Dim bCbi As ImageComboBoxItem = DirectCast(Me.CbiSearch.SelectedItem, ImageComboBoxItem)
             Dim bListid As EnumListid = CType(bCbi.ItemData, EnumListid)
             SearchResultsLists(Me.LsvExResults, bListid, Me.HoldRange, 0, 0)
-            ModCommon.UpdateMessage(True, CStr(0), False)
+            ModCommon.UpdateMessage(True, CStr(ModCommon.EnumMessage.Ready), False)
          Case Me.TxtSearch.Text.Contains("*") And Not Me.TxtSearch.Text.Contains(" ") 'keys starting with search pattern
             SearchResultsWordWildcard(Me.LsvExResults, Me.TxtSearch.Text, Me.HoldRange, 0, 0)
             ModCommon.UpdateMessage(True, CStr(Me.LsvExResults.Items.Count) + " word matches.", False)

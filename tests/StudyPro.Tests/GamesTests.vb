@@ -28,7 +28,7 @@ Public Class GamesTests
             Init.LsvExCrush.Items(2).Checked = True
             Init.ButExOk.PerformClick()
             Assert.Equal(DialogResult.OK, Init.DialogResult)
-            Assert.Equal({2, 3}, {SettingsLocal(0, 12).Int, SettingsLocal(0, 13).Int})
+            Assert.Equal({2, 3}, {SettingsLocal(0, EnumSettingsLocal.GamesTimerMinutes).Int, SettingsLocal(0, EnumSettingsLocal.GamesSpeed).Int})
             Assert.Equal(EnumGamesCrushOption.OnceUsedChapterId, CType(Init.LsvExCrush.CheckedItems(0).Tag, EnumGamesCrushOption))
         End Using
     End Sub
