@@ -78,7 +78,7 @@ Public Class FrmChapterAnalysis
 
       ' Redraw stays locked until the release near the end, so every path through here must reach
       ' it.
-      Dll.LockWindowUpdate(LsvExAnalysis.Handle.ToInt32)
+      Dll.LockWindowUpdate(LsvExAnalysis.Handle)
       LsvExAnalysis.Groups.Clear()
       LsvExAnalysis.Items.Clear()
 
@@ -102,7 +102,7 @@ Public Class FrmChapterAnalysis
       End Select
 
       For Each xListid As ModSt.EnumListid In xListids
-        UpdateProgress(True, xListid - 41, 7S, "")
+        UpdateProgress(True, xListid - 41, 7, "")
 
         Dim xList As New List(Of ModSt.StructEntry)
 
@@ -127,18 +127,18 @@ Public Class FrmChapterAnalysis
               .SubItems("SortX").Text = xEntry.DisplaySort
 
               ' Long entries are split into continuation rows; only the first row gets an image.
-              Dim xList2 = ParseByLength(xEntry.TextDisplay & " — " & xEntry.DisplayRefs & " ", 100)
-              .Text = xList2(0)
+              Dim xLines = ParseByLength(xEntry.TextDisplay & " — " & xEntry.DisplayRefs & " ", 100)
+              .Text = xLines(0)
 
-              If xList2.Count > 1 Then
-                For xSpot As Integer = 1 To xList2.Count - 1
+              If xLines.Count > 1 Then
+                For xSpot As Integer = 1 To xLines.Count - 1
                   With ModCommon.LsvItemAdd(LsvExAnalysis)
                     .Group = xGroupx
 
                     ' For a key "ABC", continuation rows get "ABC~01", "ABC~02", so they sort
                     ' right after their entry.
                     .SubItems("SortX").Text = xEntry.DisplaySort & "~" & xSpot.ToString("00")
-                    .Text = xList2(xSpot)
+                    .Text = xLines(xSpot)
 
                   End With
                 Next
@@ -174,7 +174,7 @@ Public Class FrmChapterAnalysis
 
       Dll.LockWindowUpdate(IntPtr.Zero)
 
-      UpdateProgress(True, 0, 0S, "")
+      UpdateProgress(True, 0, 0, "")
       UpdateMessage(True, EnumMessageAction.ShowReady, False)
       UpdateCursor(True, Cursors.Default)
 

@@ -107,14 +107,14 @@ Public Class FrmCommentary
 
         Dim indent As Long
         Dim tabstops(0) As Integer
-        Dim fontsize As Object
+        Dim fontsize As Single
         Dim commentarys() As StructCommentary = Nothing
         Dim commentary As StructCommentary
         Dim stylex As String = "{\rtf1\ansi\ansicpg1252\deff0\deflang1033 "
-        Dim writen As Boolean
+        Dim written As Boolean
         Dim paras() As String
         Dim para As String
-        Dim ptrlong As Integer
+        Dim done As Integer
         Dim chapterkey As Integer
 
         ' Compose Font Table.
@@ -148,8 +148,8 @@ Public Class FrmCommentary
 
         ' Fill the RichTextBox.
         For Each commentary In commentarys
-            ptrlong += 1
-            UpdateProgress(True, ptrlong, commentarys.Length, "")
+            done += 1
+            UpdateProgress(True, done, commentarys.Length, "")
 
             ' Turn half-line tags into paragraph marks.
             commentary.Comment = commentary.Comment.Replace("├Halfline┤", "¶")
@@ -214,7 +214,7 @@ Public Class FrmCommentary
                     ' Close off this hot verse.
                     Htag(HtagMax).Sellength = RtxCommentary.SelectionStart - Htag(HtagMax).Selstart
                     HtagMax += 1
-                    writen = True
+                    written = True
 
                 Case commentary.Level.Trim() = String.Empty
 
@@ -232,17 +232,17 @@ Public Class FrmCommentary
                     End With
 
                     ' Flag.
-                    writen = True
+                    written = True
 
                 Case commentary.Levelx > 0
 
                     With RtxCommentary
 
                         ' Some whitespace if needed.
-                        If writen Then
+                        If written Then
                             ' A half-height gap goes before a heading only when something was
                             ' written since the last heading.
-                            writen = False
+                            written = False
                             .SelectionFont = FontSet(SettingsFonts(0, EnumSettingsFonts.Text).Font.Name, fontsize * 0.5, False, False, False)
                             .SelectedText = vbLf
                         End If

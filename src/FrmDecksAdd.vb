@@ -55,11 +55,11 @@ Public Class FrmDecksAdd
       End Select
 
       For Each Listid As EnumListid In EnumListidTypes
-         Dim Item As Object = LsvListid.Items.Add(New ListViewItem( _
+         Dim Item As ListViewItem = LsvListid.Items.Add(New ListViewItem( _
                                      {ListidTitle(Listid, True)}, _
                                      ImageListGetIndex(LsvListid.SmallImageList, ListidImageKey(Listid)), _
                                      Color.Empty, Color.Empty, Nothing))
-         Item.tag = Listid
+         Item.Tag = Listid
       Next
       ' Every organisation's list starts with Verse, so item 0 exists. Selecting it raises
       ' SelectedIndexChanged, which sets which option panels show and their default radios.

@@ -141,7 +141,7 @@ Friend Class FrmDecksCards
                 '---Keep incrementing the count to see if the time is up yet.
 
                 BulbTimerTickSecondsCount += 1
-                LabBulbCountdown.Text = (BulbTimerTickSecondsMax - CDbl(BulbTimerTickSecondsCount.ToString)).ToString
+                LabBulbCountdown.Text = (BulbTimerTickSecondsMax - BulbTimerTickSecondsCount).ToString
 
                 If BulbTimerTickSecondsCount = BulbTimerTickSecondsMax Then
 

@@ -414,7 +414,7 @@ Friend Class FrmGames
                 ' This maps the Mini name back to a chapterx for comparison with the verse's
                 ' chapter.
                 cx = ModSt.ChapterChapterx(LstChapterid.SelectedItem.ToString)
-                chapterx = CInt(ModSt.TextData.Verses(ChapteridRefx).ChapterKey)
+                chapterx = ModSt.TextData.Verses(ChapteridRefx).ChapterKey
                 'Check to see if all entries are used for this verse
                 Dim AllFilled As Boolean
                 AllFilled = True
@@ -514,15 +514,15 @@ Friend Class FrmGames
                     ' The target is a keyword entry of the range, with its own location and
                     ' chapter, which ResultsPop later lists for it.
                     wordx = PublicEntrys(tx).WordxKey
-                    .Occurs = CInt(ModSt.TextData.Wordxs(wordx).Keyword)
-                    .Refx = CInt(PublicEntrys(tx).Locations(0).Refx)
+                    .Occurs = ModSt.TextData.Wordxs(wordx).Keyword
+                    .Refx = PublicEntrys(tx).Locations(0).Refx
                     .Wpos = PublicEntrys(tx).Locations(0).Wpos
                     .Word = ModSt.TextData.Wordxs(PublicEntrys(tx).WordxKey).Word.Trim
-                    .Entryx = CInt(tx)
-                    .Chapterx = CInt(ModSt.TextData.Verses(PublicEntrys(tx).Locations(0).Refx).ChapterKey)
+                    .Entryx = tx
+                    .Chapterx = ModSt.TextData.Verses(PublicEntrys(tx).Locations(0).Refx).ChapterKey
                 Case Else
                     'Not keyword
-                    .Occurs = CInt(ModSt.TextData.Wordxs(wordx).Occurs)
+                    .Occurs = ModSt.TextData.Wordxs(wordx).Occurs
                     .Word = ModSt.TextData.Wordxs(wordx).Word.Trim
             End Select
         End With
@@ -597,7 +597,7 @@ Friend Class FrmGames
         ' stamps it again.
         CrushShaftOrder(Sx) = 0
         Dim rod, head, word As Label
-        Dim but(3) As Button
+        Dim but(CrushButtonMax - 1) As Button
         rod = CType(PanCrush.Controls("LabCrushRod" & Sx.ToString), Label) 'Rod
         head = CType(PanCrush.Controls("LabCrushHead" & Sx.ToString), Label) 'Head
         word = CType(PanCrush.Controls("LabCrushWord" & Sx.ToString), Label) 'Word
@@ -692,32 +692,30 @@ Friend Class FrmGames
                 Array.Sort(chooseWords)
             Case ModMain.EnumGamesCrushOption.OnceUsedChapterId, ModMain.EnumGamesCrushOption.VerseChapterId
                 '       The correct answer
-                If PublicGamesOption = ModMain.EnumGamesCrushOption.VerseChapterId Then word.Text = VerseFirstWordsGet(CInt(PublicEntrys(tx).Locations(0).Refx))
+                If PublicGamesOption = ModMain.EnumGamesCrushOption.VerseChapterId Then word.Text = VerseFirstWordsGet(PublicEntrys(tx).Locations(0).Refx)
                 Dim ChapterxAnswers(CrushButtonMax - 1) As Integer
                 ' Marking the correct chapter keeps it out of the three distractors below.
                 Dim ChapterxsUsed(PublicChapterxs.GetUpperBound(0)) As Boolean
-                ChapterxAnswers(0) = CInt((ModSt.TextData.Verses(PublicEntrys(tx).Locations(0).Refx).ChapterKey))
+                ChapterxAnswers(0) = ModSt.TextData.Verses(PublicEntrys(tx).Locations(0).Refx).ChapterKey
                 'Check to see if the answer is out of the chapter range stored in the KeywordOccur database
                 For cy As Integer = 0 To PublicChapterxs.GetUpperBound(0)
                     If ChapterxAnswers(0) = PublicChapterxs(cy) Then ChapterxsUsed(cy) = True
                 Next cy
-                correct = ModSt.TextData.Chapters(CType(ChapterxAnswers(0), Integer)).Mini 'Get the 'Mini' chapter name for text
+                correct = ModSt.TextData.Chapters(ChapterxAnswers(0)).Mini 'Get the 'Mini' chapter name for text
                 '       Choose random answers
                 For cy As Integer = 1 To (CrushButtonMax - 1)
                     Dim ty As Integer
-                    Dim ChapterxToAdd As Object
                     ' Three distinct distractors are drawn, so PublicChapterxs needs at least
                     ' three chapters besides the correct one.
                     ty = ModCommon.RandomGetUsed(0, PublicChapterxs.GetUpperBound(0), ChapterxsUsed, -1)
-                    ChapterxToAdd = PublicChapterxs(ty)
-                    ChapterxAnswers(cy) = CType(ChapterxToAdd, Integer)
+                    ChapterxAnswers(cy) = PublicChapterxs(ty)
                     ChapterxsUsed(ty) = True
                 Next cy
                 'Sort the items
                 Array.Sort(ChapterxAnswers)
                 'Convert to actual names
                 For cy As Integer = 0 To (CrushButtonMax - 1)
-                    chooseWords(cy) = CStr(ModSt.TextData.Chapters(ChapterxAnswers(cy)).Mini)
+                    chooseWords(cy) = ModSt.TextData.Chapters(ChapterxAnswers(cy)).Mini
                 Next cy
         End Select
         For i As Integer = 0 To (CrushButtonMax - 1)
@@ -920,14 +918,13 @@ Friend Class FrmGames
             BounceParseUsed(Parsex) = True
             With BounceBall(Index)
                 ' This adds 10 px of padding beyond the measured text.
-                .Width = CInt(ModCommon.MeasureWidth(BounceParse(Parsex).Word, .Font) + 10)
+                .Width = ModCommon.MeasureWidth(BounceParse(Parsex).Word, .Font) + 10
                 Dim colors() As Color = {Color.DarkRed, Color.DarkBlue, Color.DarkGreen, Color.DarkCyan, _
                                             Color.DarkGoldenrod, Color.DarkGray, Color.DarkKhaki, Color.DarkOrange}
                 .BackColor = colors(ModCommon.RandomGet(0, colors.Length - 1))
                 .ForeColor = System.Drawing.Color.White
                 .Text = BounceParse(Parsex).Word
             End With
-            Dim PlaceRand As New System.Random 'Place the balls randomly
             BounceBallSpeedX(Index) = ModCommon.RandomGet(1, BounceSpeedMax)
             BounceBallSpeedY(Index) = ModCommon.RandomGet(1, BounceSpeedMax)
             BounceBallXd(Index) = BounceRandom()
@@ -1095,18 +1092,17 @@ Friend Class FrmGames
             ModCommon.LsvColAdd(LsvResultsChapter, "Wrong", "Wrong", 50, HorizontalAlignment.Right, "", False)
             ModCommon.LsvColAdd(LsvResultsChapter, "Percent", "%", 50, HorizontalAlignment.Right, "", False)
             ModCommon.LsvColWidth(LsvResultsChapter, 0, True)
-            Dim x, liChap As Integer
+            Dim x As Integer
             ' Every chapterx between the first and last is visited, including ones not in
             ' PublicChapterxs. Rows appear only where something was scored.
-            For x = CInt(PublicChapterxs(0)) To CInt(PublicChapterxs(PublicChapterxs.GetUpperBound(0)))
-                liChap = x
+            For x = PublicChapterxs(0) To PublicChapterxs(PublicChapterxs.GetUpperBound(0))
                 ' Or on the two counts is bitwise and is nonzero when either count is nonzero.
                 ' This keeps the division below from being 0/0.
-                If (ChapterRight(liChap) Or ChapterWrong(liChap)) Then
+                If (ChapterRight(x) Or ChapterWrong(x)) Then
                     ' Example: 3 right and 1 wrong gives 75.00. Catchem adds 2 per right answer,
                     ' so one hit and one miss show 2, 1 and 66.67. Zero right shows ".00" because
                     ' "###" drops the leading zero.
-                    LsvResultsChapter.Items.Add(New ListViewItem(New String() {ModSt.TextData.Chapters(x).Mini, ChapterRight(liChap).ToString, ChapterWrong(liChap).ToString, (ChapterRight(liChap) / (ChapterRight(liChap) + ChapterWrong(liChap)) * 100).ToString("###.00")}))
+                    LsvResultsChapter.Items.Add(New ListViewItem(New String() {ModSt.TextData.Chapters(x).Mini, ChapterRight(x).ToString, ChapterWrong(x).ToString, (ChapterRight(x) / (ChapterRight(x) + ChapterWrong(x)) * 100).ToString("###.00")}))
                 End If
             Next
 
@@ -1153,12 +1149,13 @@ Friend Class FrmGames
     End Sub
 
     '******************************** For Tool Crush ********************************
-    Private Function VerseFirstWordsGet(ByVal Refx As Integer) As Object
+    Private Function VerseFirstWordsGet(ByVal Refx As Integer) As String
         ''--------------------------------------------------------------------------------
         '' Called to get the first words of a verse
         ''--------------------------------------------------------------------------------
         Dim text As String = String.Empty
-        Dim parse As ModCommon.StructParse() = ModCommon.ParseGeneric(ModSt.TextData.Verses(Refx).Text, 3, True, text)
+        ModCommon.ParseGeneric(ModSt.TextData.Verses(Refx).Text, 3, True, text)
+
         Return text
     End Function
 
@@ -1174,7 +1171,7 @@ Friend Class FrmGames
                 Dim hilitemode As New ModSt.StructHiliteMode
                 hilitemode.Mode = ModRtz.EnumHiliteMode.Keywords
                 hilitemode.Style = ModRtz.EnumHiliteStyle.KeywordsColors
-                hilitemode.Refxs = ModSt.RefxsInit(CInt(PublicEntrys(i).Locations(0).Refx), CInt(PublicEntrys(i).Locations(0).RefxTo))
+                hilitemode.Refxs = ModSt.RefxsInit(PublicEntrys(i).Locations(0).Refx, PublicEntrys(i).Locations(0).RefxTo)
                 hilitemode.RefStyle = ModSt.EnumRefStyle.Full
                 hilitemode.RefSkipLine = True
                 hilitemode.RefUnderline = True

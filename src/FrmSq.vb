@@ -62,7 +62,7 @@ Public Class FrmSq
 
     Private Sub ButNext_Click(sender As Object, e As EventArgs) Handles ButNext.Click
         If Me.GrdSq.SelectedRows.Count = 0 Then Exit Sub
-        Dim i As Object = Me.GrdSq.SelectedRows(0).Index
+        Dim i As Integer = Me.GrdSq.SelectedRows(0).Index
         ' After the last row, the selection wraps around to the first.
         Me.GrdSq.ClearSelection()
         If i < Me.GrdSq.Rows.Count - 1 Then
@@ -128,9 +128,9 @@ Public Class FrmSq
             Dim Question As String = Sq.Question.Trim
             ' Each ">" in the answer counts as one answer. A count is only shown when there are
             ' several, for example "  (3)".
-            Dim Quests As Integer = ModCommon.IndexOfCount(Sq.Answer, ">")
-            If Quests > 1 Then
-                Question &= "  (" & Quests.ToString & ")"
+            Dim AnswerCount As Integer = ModCommon.IndexOfCount(Sq.Answer, ">")
+            If AnswerCount > 1 Then
+                Question &= "  (" & AnswerCount.ToString & ")"
             End If
             ' The list shows only the text after the first "/". The quiz tab removes the slash and
             ' keeps both parts.
@@ -153,11 +153,11 @@ Public Class FrmSq
                 ' If the index is outside Sq, nothing is drawn for the question, but the answer
                 ' panes are still updated below.
                 If Quesx >= 0 And Quesx <= Me.Sq.GetUpperBound(0) Then
-                    Dim Fontsize As Object = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size
+                    Dim Fontsize As Single = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size
                     Dim Question As String = Me.Sq(Quesx).Question.Replace("/", "")
-                    Dim Quests As Integer = ModCommon.IndexOfCount(Me.Sq(Quesx).Answer, ">")
-                    If Quests > 1 Then
-                        Question &= "  (" & Quests.ToString & ")"
+                    Dim AnswerCount As Integer = ModCommon.IndexOfCount(Me.Sq(Quesx).Answer, ">")
+                    If AnswerCount > 1 Then
+                        Question &= "  (" & AnswerCount.ToString & ")"
                     End If
                     Dim Refstyle As New ModSt.StructHiliteMode
                     Refstyle.Mode = ModRtz.EnumHiliteMode.Keywords
@@ -187,7 +187,7 @@ Public Class FrmSq
         Const Arrows As String = "}"
         Const SqAStyle As ModSt.EnumRefStyle = ModSt.EnumRefStyle.VerseNbr
         If Quesx >= 0 And Quesx <= Me.Sq.GetUpperBound(0) Then
-            Dim SqFontsize As Object = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size
+            Dim SqFontsize As Single = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Text).Font.Size
             Dim FontPhrase As Font = ModSettings.SettingsFonts(0, ModSettings.EnumSettingsFonts.Phrase).Font
             Dim BookmarkFont As Font = New Font(FontPhrase.Name, SqFontsize, FontStyle.Regular)
             Dim Indent As Integer = ModCommon.MeasureWidth(Arrows, BookmarkFont)
@@ -207,7 +207,7 @@ Public Class FrmSq
             Dim Hilites() As ModSt.StructHilite = Nothing
             Dim Hilitex As Integer = 0
             Dim Rtz As String = String.Empty
-            Dim Rtzq As String = String.Empty
+            Dim VerseText As String = String.Empty
             For A As Integer = 0 To Answers.GetUpperBound(0)
                 ' The "}" character is drawn in the Wingdings3 font as the bullet in front of each
                 ' answer.
@@ -227,17 +227,17 @@ Public Class FrmSq
                     RefxSave = Refx
                     ' Both the verse text and the answer are upper-cased, so quotes match
                     ' regardless of case.
-                    Rtzq = ModSt.TextData.Verses(Refx).Text.ToUpper
+                    VerseText = ModSt.TextData.Verses(Refx).Text.ToUpper
                     RefOffsetStart = 0
                 End If
                 Answers(A) = ModCommon.Truncate(Answers(A), "[", "").Substring(1).Trim
                 Dim Quotepos As Integer
                 Dim Quotelen As Integer
-                Dim Quotex As Integer = ModSt.IndexOfRawwords(0, Rtzq, Answers(A).ToUpper, Quotepos, Quotelen, 0)
+                Dim Quotex As Integer = ModSt.IndexOfRawwords(0, VerseText, Answers(A).ToUpper, Quotepos, Quotelen, 0)
                 ' The search text is cut just past the matched quote. The next answer in the same
                 ' verse can then only match later words, so repeated words are marked in order.
-                If Quotex + Answers(A).Length <= Rtzq.Length Then
-                    Rtzq = Rtzq.Substring(Quotex + Answers(A).Length).Trim
+                If Quotex + Answers(A).Length <= VerseText.Length Then
+                    VerseText = VerseText.Substring(Quotex + Answers(A).Length).Trim
                 End If
                 ReDim Preserve Hilites(Hilitex) ' redim one higher since hilitex is zero-based
                 With Hilites(Hilitex)

@@ -166,10 +166,6 @@ Partial Module ModCommon
             Locked.SuspendLayout()
             If TypeOf Locked Is ListView Then DirectCast(Locked, ListView).BeginUpdate()
         End Sub
-
-        Public Shared Sub LockWindowUpdate(hWnd As Integer)
-            LockWindowUpdate(New IntPtr(hWnd))
-        End Sub
     End Class
 
     Public Sub LockWindowUpdate(hWnd As IntPtr)

@@ -95,7 +95,7 @@ Module ModSearch
 
   End Function
 
-  Function SearchWordsEntry(ByVal Range As ModSt.StructRange, ByVal Key As String) As Object
+  Function SearchWordsEntry(ByVal Range As ModSt.StructRange, ByVal Key As String) As List(Of ModSt.StructEntry)
     '**************************************************************************************
     'Purpose Search verses for key, returning all instances of all words in key as entries
     'Inputs  Range = refx range to search

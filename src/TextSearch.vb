@@ -419,7 +419,7 @@ Friend Class TextSearch
       End With
       ' List redraw is suppressed while rows are added and released at the end of this method by
       ' passing a zero handle.
-      ModCommon.Dll.LockWindowUpdate(CInt(Me.LsvExResults.Handle))
+      ModCommon.Dll.LockWindowUpdate(Me.LsvExResults.Handle)
       Me.LsvExResults.MultiSelect = True
 
       ' The order of the cases matters. List search wins, then "*" without a space is a
@@ -466,7 +466,7 @@ Friend Class TextSearch
             End If
       End Select
 
-      ModCommon.Dll.LockWindowUpdate(CInt(IntPtr.Zero))
+      ModCommon.Dll.LockWindowUpdate(IntPtr.Zero)
    End Sub
 
    Private Sub SearchResultsLists(ByRef Lsv As ListView, ByVal Listid As EnumListid, ByVal Range As StructRange, ByRef RangeIn As Integer, ByRef RangeOut As Integer)
@@ -503,7 +503,7 @@ Friend Class TextSearch
                   Dim bLsi As ListViewItem = ModCommon.LsvItemAdd(Lsv, False, "")
                   bLsi.SubItems("Entry").Text = bArray.Text
                   bLsi.SubItems("Entry").ForeColor = ModSettings.SettingsColors(EnumSettingsColorTables.SearchDisplay, ModSt.TextData.Wordxs(bArray.WordxKey).Keyword).Color
-                  bLsi.SubItems("Chapterx").Text = CStr(0)
+                  bLsi.SubItems("Chapterx").Text = "0"
                   bLsi.SubItems("Occurs").Text = "1"
                   bOccurs = 1
                Else
@@ -532,7 +532,7 @@ Friend Class TextSearch
                Dim bLsi As ListViewItem = ModCommon.LsvItemAdd(Lsv, False, "")
                bLsi.SubItems("Entry").Text = ModSt.TextData.Wordxs(bWordx).Word
                bLsi.SubItems("Entry").ForeColor = ModSettings.SettingsColors(EnumSettingsColorTables.SearchDisplay, ModSt.TextData.Wordxs(bWordx).Keyword).Color
-               bLsi.SubItems("Chapterx").Text = CStr(0)
+               bLsi.SubItems("Chapterx").Text = "0"
                bLsi.SubItems("Occurs").Text = CStr(bConcordKeys.Length)
                RangeIn += 1
             Else
@@ -615,9 +615,9 @@ Friend Class TextSearch
    Private Sub SearchResultsNormal(ByRef Lsv As ListView, ByVal KeyDescrip As String, ByVal Keys As List(Of String), ByVal Range As StructRange, ByRef RangeIn As Integer, ByRef RangeOut As Integer)
       ' The pattern is built against an empty range so that verses outside the range are also read
       ' and counted. The returned text is placed straight after "FROM Verse".
-      Dim Chaptrs As String = ModSt.VerseDbreadPattern(New StructRange, Keys, True)
+      Dim bSqlWhere As String = ModSt.VerseDbreadPattern(New StructRange, Keys, True)
       Dim SqlConnx As System.Data.SQLite.SQLiteConnection = SQLiteConn(ModSt.FileSt(False))
-      Dim bSqlSelect As String = "SELECT * FROM Verse " & Chaptrs & " ORDER BY VerseKey"
+      Dim bSqlSelect As String = "SELECT * FROM Verse " & bSqlWhere & " ORDER BY VerseKey"
       Dim SqlDrx As SQLiteDataReader = SQLiteDr(SqlConnx, bSqlSelect, CommandBehavior.Default)
       Dim bChapterxPrev, bOccurs As Integer
       If SqlDrx.HasRows = True Then
