@@ -326,7 +326,7 @@ Friend Class FrmDecks
 
         'Variables
         Dim ArgSplit(2), ArgHead(2) As String
-        Dim ArgSplitLen, ArgHeadLen(2), I As Integer
+        Dim ArgSplitLen, ArgNumber(2), I As Integer
 
         'Divide the entry into parts (A01, A15)
         I = Arg.IndexOf("-")
@@ -350,9 +350,9 @@ Friend Class FrmDecks
                 If ModCommon.IsAlpha(ArgSplit(I).Substring(J - 1, 1), "") Then ArgSplitLen -= 1 : Exit For
             Next
             'Get only the  end of the entry (Ex: "01")
-            ArgHeadLen(I) = CInt(Val(ArgSplit(I).Substring(ArgSplit(I).Length - ArgSplitLen)))
+            ArgNumber(I) = CInt(Val(ArgSplit(I).Substring(ArgSplit(I).Length - ArgSplitLen)))
             'Unless "01" is the total length of the entry, keep the start
-            If ArgHeadLen(I).ToString.Length <> ArgSplit(I).Length Then
+            If ArgNumber(I).ToString.Length <> ArgSplit(I).Length Then
                 ' The letter prefix is kept only when the number is not the whole part. In "01"
                 ' the parsed 1 is shorter than the text, so an empty prefix is kept.
                 ArgHead(I) = ArgSplit(I).Substring(0, ArgSplit(I).Length - ArgSplitLen)
@@ -362,7 +362,7 @@ Friend Class FrmDecks
         'Prepare the string to add
         If ArgHead(2) = "" Then ArgHead(2) = ArgHead(1)
         ' A second part with no prefix takes the first one, so "A1-15" gives "A01-A15".
-        Return ArgHead(1) & ArgHeadLen(1).ToString("00") & "-" & ArgHead(2) & ArgHeadLen(2).ToString("00")
+        Return ArgHead(1) & ArgNumber(1).ToString("00") & "-" & ArgHead(2) & ArgNumber(2).ToString("00")
 
     End Function
 

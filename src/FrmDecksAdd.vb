@@ -108,9 +108,9 @@ Public Class FrmDecksAdd
       Dim CardFilename As String
       Dim Listid As EnumListid
       Dim Success As Boolean
-      Dim Letter1 As String
-      Dim Letter0 As String
-      Dim Keyword As String
+      Dim LetterSuffix As String
+      Dim Letters As String
+      Dim RangeName As String
 
       If LsvListid.SelectedItems.Count = 0 Then Exit Sub
 
@@ -134,38 +134,38 @@ Public Class FrmDecksAdd
          Info.Chapters &= Offset.ToString & ";"
       Next
 
-      Keyword = RangeDescrip(Range1.dx, EnumRefStyle.Mini, False, False)
+      RangeName = RangeDescrip(Range1.dx, EnumRefStyle.Mini, False, False)
       ' A colon cannot appear in a Windows file name, so verse separators become "=".
-      Keyword = Keyword.Replace(":", "=")
+      RangeName = RangeName.Replace(":", "=")
       If Range1.dx.FilterSelect <> EnumRangeFilterSelect.Off Then _
-         Keyword &= " - " & RangeFilterSelectDescrip(ModInfo.Orgcodex, Range1.dx.FilterSelect)
+         RangeName &= " - " & RangeFilterSelectDescrip(ModInfo.Orgcodex, Range1.dx.FilterSelect)
 
       UpdateMessage(True, EnumCursor.Progress, False)
 
       Listid = Val(LsvListid.SelectedItems(0).Tag)
-      Letter0 = ""
-      Letter1 = ""
+      Letters = ""
+      LetterSuffix = ""
 
       Select Case AlphaQ
          Case 0, 2
             If AlphaQ = 2 Then
                For i As Integer = 0 To LstOptionsAlpha.SelectedItems.Count - 1
-                  Letter0 &= LstOptionsAlpha.SelectedItems(i).ToString.Trim
+                  Letters &= LstOptionsAlpha.SelectedItems(i).ToString.Trim
                Next
-               Letter1 = " - " & Letter0
+               LetterSuffix = " - " & Letters
             End If
             ' The file name is range~type[ - letters]~driver.cardsdb, so each letter choice gets
             ' its own file.
-            CardFilename = Keyword & "~" & ListidTitle(Listid, True) & Letter1 & "~" & FileDriver("", False).Trim & ExtensionCards
-            Success = FlashcardsCreate(CardFilename, Info, Letter0, True)
+            CardFilename = RangeName & "~" & ListidTitle(Listid, True) & LetterSuffix & "~" & FileDriver("", False).Trim & ExtensionCards
+            Success = FlashcardsCreate(CardFilename, Info, Letters, True)
          Case 1
             ' This runs from Z down to A while progress counts up: ii = 26 gives "Z" and step 1 of
             ' 26. With Message False, empty letters are skipped silently and write no file.
             For ii As Integer = 26 To 1 Step -1
                UpdateProgress(True, 26 - ii + 1, 26, "")
-               Letter0 = Chr(64 + ii)
-               Letter1 = " - " & Letter0
-               CardFilename = Keyword & "~" & ListidTitle(Listid, True) & Letter1 & "~" & FileDriver("", False).Trim & ExtensionCards
+               Letters = Chr(64 + ii)
+               LetterSuffix = " - " & Letters
+               CardFilename = RangeName & "~" & ListidTitle(Listid, True) & LetterSuffix & "~" & FileDriver("", False).Trim & ExtensionCards
                FlashcardsCreate(CardFilename, Info, Chr(64 + ii), False)
             Next
             UpdateProgress(True, 0, 0, "")

@@ -26,18 +26,18 @@ Friend Class FrmQuote
         LsvColAdd(LsvExVerse, "VerseSortX", "", 0, HorizontalAlignment.Left, "Checkbox0.png", False)
         LsvColWidth(LsvExVerse, 0, True)
         LsvExVerse.Initialized = True
-        SpeechInit(Speech, ModSettings.SettingsGlobal(0, GlobSet.SpeechVolume).Int, ModSettings.SettingsGlobal(0, GlobSet.SpeechRate).Int)
+        SpeechInit(Speech, ModSettings.SettingsGlobal(0, EnumSettingsGlobal.SpeechVolume).Int, ModSettings.SettingsGlobal(0, EnumSettingsGlobal.SpeechRate).Int)
         'init codes (not null codes for 2nd call)
         Codes = "{\rtf1\ansi\ansicpg1252\deff0\deflang1033" & RtfFontTable(False) & RtfColorTable()
-        Codes &= ModRtz.RtfTabTable(ModRtz.EnumTabTable.StandardSerif, ModSettings.SettingsFonts(0, FontTarget.Text).Font.Size, Nothing, Nothing)
+        Codes &= ModRtz.RtfTabTable(ModRtz.EnumTabTable.StandardSerif, ModSettings.SettingsFonts(0, EnumSettingsFonts.Text).Font.Size, Nothing, Nothing)
         Select Case ModInfo.Orgcodex
-            Case OrgChosCodex, OrgThemCodex
-                PublicRange.FilterSelect = ModSt.SettingsRanges(0, RangeSet.FilterSelect).Int
+            Case EnumOrgcodex.BBT, EnumOrgcodex.BBB
+                PublicRange.FilterSelect = ModSt.SettingsRanges(0, EnumSettingsRanges.FilterSelect).Int
         End Select
         If ForceBreakdownMode Then
-            TextxPop(Nothing, CboTextx, PublicRange, ModSt.SettingsRanges(0, RangeSet.Textx).Int, 0, -1, False, False, False, False)
+            TextxPop(Nothing, CboTextx, PublicRange, ModSt.SettingsRanges(0, EnumSettingsRanges.Textx).Int, 0, -1, False, False, False, False)
         Else
-            TextxPop(Nothing, CboTextx, PublicRange, ModMain.SettingsLocal(0, MainLocalSet.TextxIndex).Int, 0, -1, False, True, True, False)
+            TextxPop(Nothing, CboTextx, PublicRange, ModMain.SettingsLocal(0, EnumSettingsLocal.QuoteTextX).Int, 0, -1, False, True, True, False)
         End If
     End Sub
 #End Region
@@ -51,7 +51,7 @@ Friend Class FrmQuote
     Handles CboTextx.SelectedIndexChanged
         ' The choice is saved at once, so the next Load restores it unless ForceBreakdownMode is
         ' set.
-        ModMain.SettingsLocal(0, MainLocalSet.TextxIndex).Int = CboTextx.SelectedIndex
+        ModMain.SettingsLocal(0, EnumSettingsLocal.QuoteTextX).Int = CboTextx.SelectedIndex
         SettingsSave(0, SettingsLocalFile, ModMain.SettingsLocal)
         LsvExVerse.Items.Clear()
         Dim mLbi As MyListBoxItem = DirectCast(CboTextx.SelectedItem, MyListBoxItem)
@@ -60,7 +60,7 @@ Friend Class FrmQuote
         For Each Refx As Integer In mRefxs
             Svc = String.Empty
             Select Case ModInfo.Orgcodex
-                Case OrgChosCodex, OrgThemCodex
+                Case EnumOrgcodex.BBT, EnumOrgcodex.BBB
                     Svc = CStr(RangeFilterImageIndex(ModInfo.Orgcodex, TextData.Verses(Refx)._Memory, TextData.Verses(Refx)._MemoryConsec))
             End Select
             Dim Lvi As ListViewItem = ModCommon.LsvItemAdd(LsvExVerse, False, "")
@@ -90,7 +90,7 @@ Friend Class FrmQuote
     Private Sub ButPlay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButPlay.Click
         UpdateEnabled(True)
         ' Speech is re-initialised on each Play, so current volume and rate settings apply.
-        SpeechInit(Speech, ModSettings.SettingsGlobal(0, GlobSet.SpeechVolume).Int, ModSettings.SettingsGlobal(0, GlobSet.SpeechRate).Int)
+        SpeechInit(Speech, ModSettings.SettingsGlobal(0, EnumSettingsGlobal.SpeechVolume).Int, ModSettings.SettingsGlobal(0, EnumSettingsGlobal.SpeechRate).Int)
         Quoting = True
         ' Repeat is re-read after each pass, so unticking it ends play after the current pass. A
         ' pass with no verse checked ends play too, as it plays nothing.
@@ -136,7 +136,7 @@ Friend Class FrmQuote
             Dim Text As String = Parse(WordCount).Bef & Parse(WordCount).Word & Parse(WordCount).Aft
             ' HiliteFormat output carries ├ and ┤ in place of backslash and space; they are mapped
             ' back and ☺ is dropped before appending as RTF.
-            Text = ModSt.HiliteFormat(Text, mHiliteMode, Nothing, False, Nothing, 0, 1, ModSettings.SettingsFonts(0, FontTarget.Text).Font.Size, "") : Text = Text.Replace("├", "\")
+            Text = ModSt.HiliteFormat(Text, mHiliteMode, Nothing, False, Nothing, 0, 1, ModSettings.SettingsFonts(0, EnumSettingsFonts.Text).Font.Size, "") : Text = Text.Replace("├", "\")
             Text = Text.Replace("┤", " ") : Text = Text.Replace("☺", "") : RtxVerse.SelectedRtf = Codes & Text & "}"
         End If
     End Sub

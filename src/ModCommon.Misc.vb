@@ -1,36 +1,8 @@
 ''' <summary>
 ''' Small shared helpers: random numbers, waiting, safe division, file deletion and speech through
-''' the SpeechSynthesizer, and the names FrmQuote gives to settings slots and organizations.
+''' the SpeechSynthesizer.
 ''' </summary>
 Partial Module ModCommon
-
-#Region "SECTION NAMES FROM FrmQuote"
-    ''' <summary>The SettingsGlobal slots of the speech volume and rate (as FrmDecksCards passes them).</summary>
-    Public Enum GlobSet
-        SpeechVolume = 23
-        SpeechRate = 24
-    End Enum
-
-    ''' <summary>The SettingsFonts slot of the text font.</summary>
-    Public Enum FontTarget
-        Text = ModSettings.EnumSettingsFonts.Text
-    End Enum
-
-    ''' <summary>The SettingsRanges slots of the chosen chapter and of the range filter.</summary>
-    Public Enum RangeSet
-        Textx = 2
-        FilterSelect = 10
-    End Enum
-
-    ''' <summary>The SettingsLocal slot of Quote's chapter.</summary>
-    Public Enum MainLocalSet
-        TextxIndex = ModMain.EnumSettingsLocal.QuoteTextX
-    End Enum
-
-    ''' <summary>The organizations whose verses carry the memory-verse mark and range filter.</summary>
-    Public Const OrgChosCodex As EnumOrgcodex = EnumOrgcodex.BBT
-    Public Const OrgThemCodex As EnumOrgcodex = EnumOrgcodex.BBB
-#End Region
 
 #Region "SECTION RANDOM, WAIT, MATH, FILES"
     Private ReadOnly RandomGen As New Random
