@@ -1,7 +1,4 @@
 Imports System.ComponentModel
-Imports DevComponents.DotNetBar
-Imports DevComponents.DotNetBar.Controls
-Imports DevComponents.DotNetBar.Metro
 Imports System.Drawing
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

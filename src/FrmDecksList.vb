@@ -1,8 +1,3 @@
-Imports DevComponents.DotNetBar.Metro
-Imports DevComponents.Editors
-Imports DevComponents.DotNetBar
-Imports DevComponents.Tree
-
 Partial Class FrmDecksList
 
 #Region " Declarations "
@@ -17,7 +12,7 @@ Partial Class FrmDecksList
 #End Region
 
 #Region " Form"
-    Private Sub FrmLists_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub FrmDecksList_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The deck is read back from the file rather than taken from PublicCardsDatas, so the
         ' summary reflects what each click has already saved.
         Dim Datas() As StructDecksCardsData = DecksCardsFileDataRead(PublicFile)
@@ -31,7 +26,7 @@ Partial Class FrmDecksList
     ''' PublicFile and PublicCardsDatas must be set before the form is shown. The deck needs at
     ''' least one card, because the first list item is selected without a check.
     ''' </summary>
-    Private Sub FrmLists_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FrmDecksList_Load(sender As Object, e As EventArgs) Handles Me.Load
         FrmInit(Me, My.Resources.Tool_Decks_64, "List Deck", Nothing, Nothing)
 
         'Initialize listviewex Items
@@ -62,7 +57,7 @@ Partial Class FrmDecksList
         CardsShowing = True
     End Sub
 
-    Private Sub FrmLists_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub FrmDecksList_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         ' This re-draws the selected card at the new size. The handler does not use its sender or
         ' event arguments.
         LsvExItems_SelectedIndexChanged(Nothing, Nothing)
@@ -71,8 +66,6 @@ Partial Class FrmDecksList
 
 #Region " LsvExItems"
     Private Sub LsvExItems_MouseClick(sender As Object, e As MouseEventArgs) Handles LsvExItems.MouseClick
-        Dim ItemText As String = String.Empty
-
         If LsvExItems.SelectedItems.Count <> 1 Then Exit Sub
 
         'which column was clicked
@@ -84,7 +77,6 @@ Partial Class FrmDecksList
         HitT = LsvExItems.HitTest(Pt)
         Col = HitT.Item.SubItems.IndexOf(HitT.SubItem)
 
-        Dim Index As Integer = Val(LsvExItems.SelectedItems(0).Tag)
         Select Case (LsvExItems.Columns(Col).Name)
             Case "Bookmark"
                 ' A click on the Bookmark or Status cell does the same as the matching button,

@@ -1,10 +1,10 @@
 Friend Class FrmGamesInit
     Public PublicTool As EnumTool
 
-    Private Sub FrmGamesInit_FormClosing(sender As Object, Object_e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmGamesInit_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' An Abort result cancels the close, so the dialog stays open instead of returning to the
         ' caller.
-        If DialogResult = DialogResult.Abort Then Object_e.Cancel = True
+        If DialogResult = DialogResult.Abort Then e.Cancel = True
     End Sub
 
     Private Sub FrmGamesInit_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

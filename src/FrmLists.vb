@@ -45,12 +45,12 @@ Public Class FrmLists
         If Me.LsvExEntry.SelectedItems.Count = 1 Then
             ' Tag holds an index into Entrys, so rows must come from the same UpdateResults call
             ' that filled Entrys.
-            Dim Oldx As Integer = CInt(Val(LsvExEntry.SelectedItems(0).Tag))
+            Dim Entryx As Integer = CInt(Val(LsvExEntry.SelectedItems(0).Tag))
             Dim DeckData As ModMain.StructDecksCardsData = New ModMain.StructDecksCardsData()
-            DeckData.Text = Entrys(Oldx).Text
-            DeckData.Locations = Entrys(Oldx).Locations
-            DeckData.WordxKey = Entrys(Oldx).WordxKey
-            DeckData.Occurs = Entrys(Oldx).Occurs
+            DeckData.Text = Entrys(Entryx).Text
+            DeckData.Locations = Entrys(Entryx).Locations
+            DeckData.WordxKey = Entrys(Entryx).WordxKey
+            DeckData.Occurs = Entrys(Entryx).Occurs
             DecksCardsShow(Nothing, Me.PictureBoxHiliteText, 1,
              SettingsFonts(0, EnumSettingsFonts.Text).Font.Size, ModMain.EnumDecksCardsMode.List, ListidCurrent, DeckData, False)
         End If

@@ -14,8 +14,7 @@ Friend Class FrmSearch
 
   Private Sub FrmSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     ' Escape closes the form even when a child control has focus, because KeyPreview is on.
-    Dim KeyCode As Integer = e.KeyCode
-    Select Case KeyCode
+    Select Case e.KeyCode
       Case Keys.Escape
         Me.Close()
     End Select

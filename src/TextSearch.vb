@@ -254,7 +254,7 @@ Friend Class TextSearch
 
    Private Sub RtxExSearch_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RtxExSearch.MouseUp
       Dim bRef As String
-      Dim bStart As Integer, bLength As Integer, bPos As Integer
+      Dim bStart As Integer, bPos As Integer
       Dim bWork As RichTextBoxEx
 
       ' The value stays 0 unless a caret click without a selection falls inside a [reference].
@@ -678,7 +678,7 @@ Friend Class TextSearch
    '==========================================================================================
 
    Private Function EditedSelectedTextGet(ByVal AllowMultipleVerses As Boolean) As String
-      Dim bText As String = String.Empty, bStart As Integer, bStop As Integer, bDelimiters() As String, bPos As Integer, bLen As Integer
+      Dim bText As String = String.Empty, bStart As Integer, bStop As Integer, bDelimiters() As String, bPos As Integer
       Dim bEnd As Integer
       EditedSelectedTextGet = String.Empty
       ' A selection containing a bracket spans verse references and is widened to whole verses
@@ -748,7 +748,7 @@ Friend Class TextSearch
       ' This runs for a caret with no selection or a selection without brackets; otherwise the
       ' result is 0.
       If Me.RtxExSearch.SelectionLength = 0 OrElse (Me.RtxExSearch.SelectedText <> "" AndAlso (Me.RtxExSearch.SelectedText.Contains("[") = False And Me.RtxExSearch.SelectedText.Contains("]") = False)) Then
-         Dim bWork As New RichTextBoxEx, bStart As Integer, bStop As Integer, bPos As Integer, bRtxPosition As Integer, bRtxStart As Integer, bRtxStop As Integer
+         Dim bWork As New RichTextBoxEx, bStart As Integer, bStop As Integer, bRtxPosition As Integer, bRtxStart As Integer, bRtxStop As Integer
          With bWork
             .Rtf = Me.RtxExSearch.Rtf
             .SelectionStart = Me.RtxExSearch.SelectionStart
