@@ -1,6 +1,6 @@
 Public Class FrmDecksAdd
    Private Sub FrmDecksAdd_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-      Dim EnumListidTypes As EnumListid()
+      Dim ListidTypes As EnumListid()
       Dim i As Integer
 
       FrmInit(Me, Nothing, "", PanBar, New Button() {ButExOk, ButExCancel})
@@ -32,29 +32,29 @@ Public Class FrmDecksAdd
 
       Select Case ModInfo.Orgcodex
          Case EnumOrgcodex.BBT
-            EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2, _
+            ListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2, _
                                EnumListid.BackToBacks, EnumListid.Alliterations}
          Case EnumOrgcodex.BBB
-            EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1}
+            ListidTypes = {EnumListid.Verse, EnumListid.Keywords1}
          Case EnumOrgcodex.AG
-            EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2}
+            ListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2}
          Case EnumOrgcodex.UPCJR, EnumOrgcodex.UPCSR
             ' The UPC beginner division gets only Verse and Keywords1.
             Select Case DivisionFromString(SettingsGlobal(0, EnumSettingsGlobal.Division).Str)
                Case EnumDivision.UPCJR_Beginner
-                  EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1}
+                  ListidTypes = {EnumListid.Verse, EnumListid.Keywords1}
                Case Else
-                  EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords, EnumListid.Keywords1, EnumListid.Keywords2, EnumListid.Keywords3}
+                  ListidTypes = {EnumListid.Verse, EnumListid.Keywords, EnumListid.Keywords1, EnumListid.Keywords2, EnumListid.Keywords3}
             End Select
          Case EnumOrgcodex.CMA
-            EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.WordPhrase2, EnumListid.WordPhrase3}
+            ListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.WordPhrase2, EnumListid.WordPhrase3}
          Case EnumOrgcodex.NAZ
-            EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2, EnumListid.Keywords3}
+            ListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2, EnumListid.Keywords3}
          Case Else
-            EnumListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2}
+            ListidTypes = {EnumListid.Verse, EnumListid.Keywords1, EnumListid.Keywords2}
       End Select
 
-      For Each Listid As EnumListid In EnumListidTypes
+      For Each Listid As EnumListid In ListidTypes
          Dim Item As ListViewItem = LsvListid.Items.Add(New ListViewItem( _
                                      {ListidTitle(Listid, True)}, _
                                      ImageListGetIndex(LsvListid.SmallImageList, ListidImageKey(Listid)), _
