@@ -166,7 +166,7 @@ Public Class FrmDecksAdd
                Letters = Chr(64 + ii)
                LetterSuffix = " - " & Letters
                CardFilename = RangeName & "~" & ListidTitle(Listid, True) & LetterSuffix & "~" & FileDriver("", False).Trim & ExtensionCards
-               FlashcardsCreate(CardFilename, Info, Chr(64 + ii), False)
+               FlashcardsCreate(CardFilename, Info, Letters, False)
             Next
             UpdateProgress(True, 0, 0, "")
             ' Per-letter results are ignored, so this branch always reports success.

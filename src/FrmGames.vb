@@ -1155,7 +1155,6 @@ Friend Class FrmGames
         ''--------------------------------------------------------------------------------
         Dim text As String = String.Empty
         ModCommon.ParseGeneric(ModSt.TextData.Verses(Refx).Text, 3, True, text)
-
         Return text
     End Function
 
